@@ -233,13 +233,13 @@ Public Class Communication
                         Dim streamPost1 As Stream = responsePost1.GetResponseStream()
                         Dim readerPost1 As New StreamReader(streamPost1)
                         sTimeZone = readerPost1.ReadToEnd()
-                        sZoneTag = General.GetXMLTag(sTimeZone, "timeZone")
+                        sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone")
                         If InStr(sZoneTag, "+") > 0 Then
-                            sZoneTag = General.GetXMLTag(sTimeZone, "timeZone").Remove(0, 4)
+                            sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone").Remove(0, 4)
                             dbStartTime = CLng(Str(5)) - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                             dbEndTime = CLng(Str(6)) - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                         ElseIf InStr(sZoneTag, "-") > 0 Then
-                            sZoneTag = General.GetXMLTag(sTimeZone, "timeZone").Remove(0, 4)
+                            sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone").Remove(0, 4)
                             dbStartTime = CLng(Str(5)) + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                             dbEndTime = CLng(Str(6)) + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                         End If

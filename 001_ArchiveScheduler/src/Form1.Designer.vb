@@ -106,7 +106,7 @@ Partial Class Form1
         Me.AxLightWeightOcx1.Enabled = True
         Me.AxLightWeightOcx1.Location = New System.Drawing.Point(46, 57)
         Me.AxLightWeightOcx1.Name = "AxLightWeightOcx1"
-        Me.AxLightWeightOcx1.OcxState = CType(resources.GetObject("AxLightWeightOcx1.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxLightWeightOcx1.OcxState = CType(resources.GetObject("AxLightWeightOcx1.OcxState"), AxLightWeightOcxLib.AxLightWeightOcx.State)
         Me.AxLightWeightOcx1.Size = New System.Drawing.Size(0, 0)
         Me.AxLightWeightOcx1.TabIndex = 1
         '

@@ -189,6 +189,8 @@ Public Class Form1
     End Sub
 
     Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDoubleClick
-
+        frmArchiverProgress.Show()
+        frmArchiverProgress.WindowState = FormWindowState.Normal
+        frmArchiverProgress.Activate()
     End Sub
 End Class

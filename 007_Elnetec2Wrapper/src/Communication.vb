@@ -132,6 +132,7 @@ Public Class Communication
                     Reader = New System.IO.StreamReader(ResponseStream)
                     StreamAckno = Reader.ReadToEnd()
                     xAckno = StreamAckno
+                    WebResponse.Close()
                 End With
 
 

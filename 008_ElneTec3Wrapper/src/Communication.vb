@@ -128,6 +128,7 @@ Public Class Communication
 
             Dim sr As New System.IO.StreamReader(resp.GetResponseStream)
             Data = sr.ReadToEnd
+            resp.Close()
             xAckno = Data
 
             If InStr(xAckno.ToLower, "401 unauthorized") Then
@@ -167,6 +168,7 @@ Public Class Communication
 
             sr = New System.IO.StreamReader(resp.GetResponseStream)
             Data = sr.ReadToEnd
+            resp.Close()
             xAckno = Data
 
 
@@ -230,6 +232,7 @@ Public Class Communication
 
             Dim sr As New System.IO.StreamReader(resp.GetResponseStream)
             Data = sr.ReadToEnd
+            resp.Close()
             xAckno = Data
 
             If InStr(xAckno.ToLower, "401 unauthorized") Then
@@ -256,6 +259,7 @@ Public Class Communication
 
             sr = New System.IO.StreamReader(resp.GetResponseStream)
             Data = sr.ReadToEnd
+            resp.Close()
             retVal3 = Data
 
             xStramEnabledStatus = getACKValueOf(getTagValue(retVal3, "enabled", "Video", 2), "enabled")

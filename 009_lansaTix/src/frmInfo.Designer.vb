@@ -28,6 +28,7 @@
         Me.lblIPAddress = New System.Windows.Forms.Label
         Me.lblDeviceName = New System.Windows.Forms.Label
         Me.lblDeviceN = New System.Windows.Forms.Label
+        Me.lblchannel = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '
         'lblPor
@@ -87,6 +88,14 @@
         Me.lblDeviceN.Text = "Device Name"
         Me.lblDeviceN.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
+        'lblchannel
+        '
+        Me.lblchannel.Location = New System.Drawing.Point(245, 5)
+        Me.lblchannel.Name = "lblchannel"
+        Me.lblchannel.Size = New System.Drawing.Size(45, 13)
+        Me.lblchannel.TabIndex = 16
+        Me.lblchannel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
         'frmInfo
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -98,6 +107,7 @@
         Me.Controls.Add(Me.lblIPAddress)
         Me.Controls.Add(Me.lblDeviceName)
         Me.Controls.Add(Me.lblDeviceN)
+        Me.Controls.Add(Me.lblchannel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmInfo"
@@ -113,4 +123,5 @@
     Friend WithEvents lblIPAddress As System.Windows.Forms.Label
     Friend WithEvents lblDeviceName As System.Windows.Forms.Label
     Friend WithEvents lblDeviceN As System.Windows.Forms.Label
+    Friend WithEvents lblchannel As System.Windows.Forms.Label
 End Class

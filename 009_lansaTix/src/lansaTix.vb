@@ -78,6 +78,26 @@ Public Class lansaTix
     Private Sub lansaTix_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
         e.Effect = DragDropEffects.All
     End Sub
+    ''' <summary>
+    ''' Opens the full-screen form over the screen that holds the tile and hands its window to the
+    ''' owner through FullScreen. A double-click on that form closes it through subCloseFullScreen.
+    ''' </summary>
+    Private Sub lansaTix_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _IsFullscreenAllowed = False Or _isFullScreen = True Then Exit Sub
+        frm = New frmFullScreen
+        frm.Tag = Me
+        frm.Tag2 = lblReconnect
+        frm.XCordinate = Screen.FromControl(Me).Bounds.Location
+        frm.intWidth = Screen.FromControl(Me).Bounds.Width
+        frm.intHeight = Screen.FromControl(Me).Bounds.Height
+        AddHandler frm.CloseFullScreen, AddressOf subCloseFullScreen
+        frm.Show()
+        _isFullScreen = True
+        RaiseEvent FullScreen(Me, frm.Handle)
+    End Sub
+    Private Sub FullScreenToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        lansaTix_DoubleClick(sender, e)
+    End Sub
     Private Sub subCloseFullScreen(ByVal frm As Form)
         Try
             lblReconnect.BringToFront()

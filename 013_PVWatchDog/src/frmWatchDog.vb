@@ -20,7 +20,7 @@ Public Class frmWatchDog
                 ' An empty xz.ef is created before every stop or kill of RecordingServer in this
                 ' class. Keep it ahead of the stop call.
                 File.Create(Application.StartupPath & "\xz.ef").Close()
-                Dim strControllerURI As String = "ipc://myClientStartRecording/DevRemoteObj"
+                Dim strControllerURI As String = "ipc://myClientStartRecording/ZenvalinRemoteObj"
                 ' Activator.GetObject only builds a proxy, and no connection is made until
                 ' RunStatus is called. An absent server therefore throws at RunStatus, and the
                 ' outer Catch logs it.
@@ -65,7 +65,7 @@ Public Class frmWatchDog
                 ' Only the first process found with that name is checked.
                 If Not objProcess(0).Responding Then
                     File.Create(Application.StartupPath & "\xz.ef").Close()
-                    Dim strControllerURI As String = "ipc://myClientStartRecording/DevRemoteObj"
+                    Dim strControllerURI As String = "ipc://myClientStartRecording/ZenvalinRemoteObj"
                     SharedObj = CType(Activator.GetObject(GetType(SharedInterfaces.ICommunicationService), strControllerURI), SharedInterfaces.ICommunicationService)
                     SharedObj.RunStatus("Stop", "RecordingServer")
                     tmrStartScheduler.Enabled = True
@@ -307,7 +307,7 @@ Public Class frmWatchDog
                             ' The recorder is told of the new path over IPC. If this fails, the
                             ' database stays switched and nothing is logged.
                             Try
-                                Dim strControllerURI As String = "ipc://myClientStartRecording/DevRemoteObj"
+                                Dim strControllerURI As String = "ipc://myClientStartRecording/ZenvalinRemoteObj"
                                 SharedObj = CType(Activator.GetObject(GetType(SharedInterfaces.ICommunicationService), strControllerURI), SharedInterfaces.ICommunicationService)
                                 SharedObj.RequestforRecordingPathChange(currentActiveRecordingPath)
                             Catch ex As Exception
@@ -447,7 +447,7 @@ Public Class frmWatchDog
                             End If
 
                             Try
-                                Dim strControllerURI As String = "ipc://myClientStartRecording/DevRemoteObj"
+                                Dim strControllerURI As String = "ipc://myClientStartRecording/ZenvalinRemoteObj"
                                 SharedObj = CType(Activator.GetObject(GetType(SharedInterfaces.ICommunicationService), strControllerURI), SharedInterfaces.ICommunicationService)
                                 SharedObj.RequestforRecordingPathChange(currentActiveRecordingPath)
                             Catch ex As Exception
@@ -481,7 +481,7 @@ Public Class frmWatchDog
     ''' </summary>
     Public Sub SendIPCommand(ByVal currentActiveRecordingPath As String)
         Try
-            Dim strControllerURI As String = "ipc://myClientStartRecording/DevRemoteObj"
+            Dim strControllerURI As String = "ipc://myClientStartRecording/ZenvalinRemoteObj"
             SharedObj = CType(Activator.GetObject(GetType(SharedInterfaces.ICommunicationService), strControllerURI), SharedInterfaces.ICommunicationService)
             SharedObj.RequestforRecordingPathChange(currentActiveRecordingPath)
         Catch ex As Exception

@@ -275,7 +275,7 @@ Partial Class NVRWrapper
         Me.AxLVActiveX1.Enabled = True
         Me.AxLVActiveX1.Location = New System.Drawing.Point(0, 0)
         Me.AxLVActiveX1.Name = "AxLVActiveX1"
-        Me.AxLVActiveX1.OcxState = CType(resources.GetObject("AxLVActiveX1.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.AxLVActiveX1.OcxState = CType(resources.GetObject("AxLVActiveX1.OcxState"), AxLVActiveXLib.AxLVActiveX.State)
         Me.AxLVActiveX1.Size = New System.Drawing.Size(1, 0)
         Me.AxLVActiveX1.TabIndex = 2
         '

@@ -1,4 +1,9 @@
 Public Class frmSnapshotViewer
+    ''' <summary>
+    ''' Set by the live-view tiles that open the viewer, for the snapshot they show.
+    ''' </summary>
+    Public Property DeviceName() As String
+    Public Property ChannelName() As String
 
     ''' <summary>
     ''' The window sizes itself to the snapshot once it loads, and the print layout copies the
@@ -11,7 +16,8 @@ Public Class frmSnapshotViewer
         Try
             ' Tag holds the snapshot location. The load is asynchronous, so sizing waits for
             ' LoadCompleted, and any failure leaves the designer size.
-            Me.PictureBox1.ImageLocation = Me.Tag
+            ' GDI+ opens the path as given, so it gets "/", which Windows also takes.
+            Me.PictureBox1.ImageLocation = Replace(Me.Tag, "\", "/")
         Catch ex As Exception
 
         End Try

@@ -10,7 +10,7 @@ namespace VelviFen
     /// interface name is a double-null-terminated list, as the attribute's string format requires.
     /// </summary>
     [ComImport, Guid("4AFF5801-9094-425F-98B3-41D16D3EC468"), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FControl), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("VelviFen._DElneTec3Events\0\0")]
-    public class ElneTec3Class : _DElneTec3, ElneTec3, _DElneTec3Events_Event
+    public partial class ElneTec3Class : _DElneTec3, ElneTec3, _DElneTec3Events_Event
     {
         /// <summary>
         /// PreserveSig on every member means failure codes come back as the return value and are

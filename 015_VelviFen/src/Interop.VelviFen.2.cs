@@ -12,7 +12,7 @@ namespace VelviFen
     [Guid("76B6D2EB-610F-4902-B550-E7ECF17526D5")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
-    public interface _DElneTec3
+    public partial interface _DElneTec3
     {
         /// <summary>
         /// DispIds 7 to 91 run here without gaps. A new member needs the DispId the control itself

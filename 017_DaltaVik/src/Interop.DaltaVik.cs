@@ -13,7 +13,7 @@ namespace DaltaVik {
                     | (System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)))]
     [System.Runtime.InteropServices.GuidAttribute("F25F39F4-3608-49FB-8FBB-23424F83C71F")]
     [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
-    public interface _DElneTec2 {
+    public partial interface _DElneTec2 {
         /// <summary>
         /// Every member carries PreserveSig. The value the control returns comes back as the method
         /// result, and no exception is raised for it. Callers must check the returned code or flag

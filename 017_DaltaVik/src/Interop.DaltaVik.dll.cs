@@ -11,7 +11,7 @@ namespace DaltaVik {
     [System.Runtime.InteropServices.Guid("9824A571-3692-4D71-876A-33EC502113BA")]
     [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
     [System.Runtime.InteropServices.ComSourceInterfaces("DaltaVik._DElneTec2Events\0\0")]
-    public class ElneTec2Class : _DElneTec2, ElneTec2, _DElneTec2Events_Event {
+    public partial class ElneTec2Class : _DElneTec2, ElneTec2, _DElneTec2Events_Event {
         
         /// <summary>
         /// Each member is bound by its DispId, not by its name or its position in this file, so the

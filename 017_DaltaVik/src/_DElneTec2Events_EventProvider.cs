@@ -1902,7 +1902,7 @@ namespace DaltaVik {
         }
         
         public void Dispose() {
-            this.Finalize();
+            typeof(object).GetMethod("Finalize", global::System.Reflection.BindingFlags.NonPublic | global::System.Reflection.BindingFlags.Instance).Invoke(this, null);
             // Called after the explicit Finalize so the collector does not run the finalizer a
             // second time for this object.
             global::System.GC.SuppressFinalize(this);

@@ -15,7 +15,7 @@ namespace LightWeightOcxLib
 	[global::System.Runtime.InteropServices.TypeLibType(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | global::System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
 	[global::System.Runtime.InteropServices.Guid("6EEB869F-2202-4493-8864-AA82DFCF5B86")]
 	[global::System.Runtime.InteropServices.ComImport]
-	public class LightWeightOcxClass : _DLightWeightOcx, LightWeightOcx, _DLightWeightOcxEvents_Event
+	public partial class LightWeightOcxClass : _DLightWeightOcx, LightWeightOcx, _DLightWeightOcxEvents_Event
 	{
 		/// <summary>
 		/// Every member below follows this pattern. InternalCall has the runtime forward the call

@@ -168,7 +168,7 @@ namespace PBActiveXLib {
     [System.Runtime.InteropServices.ComSourceInterfacesAttribute("PBActiveXLib._DPBActiveXEvents\0\0")]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
-    public class PBActiveXClass : _DPBActiveX, PBActiveX, _DPBActiveXEvents_Event {
+    public partial class PBActiveXClass : _DPBActiveX, PBActiveX, _DPBActiveXEvents_Event {
         
         /// <summary>
         /// Connect

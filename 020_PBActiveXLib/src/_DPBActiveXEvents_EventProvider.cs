@@ -595,7 +595,7 @@ namespace PBActiveXLib
         {
             // Finalize runs here directly, and SuppressFinalize then stops the garbage collector
             // from calling it a second time.
-            Finalize();
+            typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(this, null);
             System.GC.SuppressFinalize(this);
         }
     }

@@ -46,7 +46,7 @@ Public Class lwWrapper
     Private _SetPlayPause As Boolean = False
     Private _fsViewHandle As Integer
 
-    Private WithEvents Comm As Communication = New Communication
+    Public WithEvents Comm As Communication = New Communication
     Private ShowToolStripBL As Boolean = False
 
     Public Event Close_Stream(ByVal Eplus As Object)
@@ -602,6 +602,31 @@ Public Class lwWrapper
 #Region "Flag defining wether to Grab or resuming from pause"
 
     ''' <summary>
+    ''' Opens the full-screen form over the screen that holds the control and hands its window to
+    ''' the owner through FullScreen. A double-click on that form closes it through
+    ''' subCloseFullScreen.
+    ''' </summary>
+    Private Sub lwWrapper_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _isFullScreenAllowed = False Or _isFullScreen = True Then Exit Sub
+        frm = New frmFullScreen
+        frm.Tag = Me
+        frm.Tag2 = lblReconnect
+        frm.XCordinate = Screen.FromControl(Me).Bounds.Location
+        frm.intWidth = Screen.FromControl(Me).Bounds.Width
+        frm.intHeight = Screen.FromControl(Me).Bounds.Height
+        AddHandler frm.CloseFullScreen, AddressOf subCloseFullScreen
+        frm.Show()
+        _isFullScreen = True
+        RaiseEvent FullScreen(Me, frm.Handle)
+    End Sub
+    Private Sub FullScreenToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        lwWrapper_DoubleClick(sender, e)
+    End Sub
+    Private Sub Panel1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        lwWrapper_DoubleClick(sender, e)
+    End Sub
+
+    ''' <summary>
     ''' _isFullScreen is cleared before FullScreen is raised so handlers see the control as not full
     ''' screen. The form is closed last, and any exception is swallowed.
     ''' </summary>
@@ -696,13 +721,14 @@ Public Class lwWrapper
 
             ' This polls every 200 ms until the file is visible, and only then opens the viewer on
             ' it.
-            BMPPicture.Save(PATH + "\" + Timestr + ".bmp")
+            ' GDI+ writes the path as given, so it gets "/", which Windows also takes.
+            BMPPicture.Save(Replace(PATH + "\" + Timestr + ".bmp", "\", "/"))
             Threading.Thread.Sleep(200)
             While (Not (IO.File.Exists(PATH + "\" + Timestr + ".bmp")))
                 Threading.Thread.Sleep(200)
             End While
 
-            Dim frmObj As New SnapshotViewer
+            Dim frmObj As New frmSnapshotViewer
 
             frmObj.Tag = PATH + "\" + Timestr + ".bmp"
             frmObj.Text = DeviceName + ":" + Timestr + ".bmp"
@@ -711,13 +737,14 @@ Public Class lwWrapper
             frmObj.PictureBox1.Tag = Me.ShowChannel + 1
         Else
 
-            BMPPicture.Save(PATH + "\" + Timestr + ".bmp")
+            ' GDI+ writes the path as given, so it gets "/", which Windows also takes.
+            BMPPicture.Save(Replace(PATH + "\" + Timestr + ".bmp", "\", "/"))
             Threading.Thread.Sleep(200)
             While (Not (IO.File.Exists(PATH + "\" + Timestr + ".bmp")))
                 Threading.Thread.Sleep(200)
             End While
 
-            Dim frmObj As New SnapshotViewer
+            Dim frmObj As New frmSnapshotViewer
 
             frmObj.Tag = PATH + "\" + Timestr + ".bmp"
             frmObj.Text = DeviceName + ":" + Timestr + ".bmp"
@@ -728,7 +755,7 @@ Public Class lwWrapper
     Public Sub ShowSnapshot(ByVal SnapshotFileName As String)
         ' A missing file is ignored silently.
         If (File.Exists(SnapshotFileName) = True) Then
-            Dim frmObj As New SnapshotViewer
+            Dim frmObj As New frmSnapshotViewer
 
             frmObj.Tag = SnapshotFileName
             frmObj.Text = DeviceName + ":" + SnapshotFileName
@@ -847,7 +874,7 @@ Lwa:
             Me.ToolTip1.Dispose()
             Me.lblReconnect.Dispose()
             frmFullScreen.Dispose()
-            SnapshotViewer.Dispose()
+            frmSnapshotViewer.Dispose()
             If Not (Me.Comm Is Nothing) Then
                 ' Setting a WithEvents field to Nothing detaches its Handles-clause handlers.
                 Me.Comm = Nothing

@@ -63,12 +63,13 @@ Public Class Communication
                 End With
                 ' GetResponse throws on an error status or timeout, sending control to the Catch.
                 ' The body is read but never checked, so any successful response counts as
-                ' reachable.
+                ' reachable. Closing the response gives its connection back for the next request.
                 Dim myHttpWebResponse As HttpWebResponse = DirectCast(myHttpWebRequest.GetResponse(), HttpWebResponse)
                 Dim streamResponse As Stream = myHttpWebResponse.GetResponseStream()
                 Dim streamRead As New StreamReader(streamResponse)
                 Dim readBuff As String = streamRead.ReadToEnd()
                 Dim Output As String = readBuff
+                myHttpWebResponse.Close()
                 myHttpWebRequest = Nothing
                 ' The event gets the whole Info string, password included.
                 RaiseEvent CameraReachable(Info)
@@ -95,6 +96,7 @@ Public Class Communication
                 Dim streamRead As New StreamReader(streamResponse)
                 Dim readBuff As String = streamRead.ReadToEnd()
                 Dim Output As String = readBuff
+                myHttpWebResponse.Close()
                 myHttpWebRequest = Nothing
                 RaiseEvent CameraReachable(Info)
             ElseIf DeviceTypeOnLWIP(data(7)) = "Afreey" Then
@@ -113,6 +115,7 @@ Public Class Communication
                 Dim streamRead As New StreamReader(streamResponse)
                 Dim readBuff As String = streamRead.ReadToEnd()
                 Dim Output As String = readBuff
+                myHttpWebResponse.Close()
                 myHttpWebRequest = Nothing
                 RaiseEvent CameraReachable(Info)
             ElseIf DeviceTypeOnLWIP(data(7)) = "DVR" Then
@@ -138,6 +141,7 @@ Public Class Communication
                 Dim streamRead As New StreamReader(streamResponse)
                 Dim readBuff As String = streamRead.ReadToEnd()
                 Dim Output As String = readBuff
+                myHttpWebResponse.Close()
                 myHttpWebRequest = Nothing
                 RaiseEvent CameraReachable(Info)
             End If

@@ -701,6 +701,67 @@ Public Class NotifyIcon
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs on the UI thread, which owns the ActiveX control. It opens one capture session for the
+    ''' device channel and registers it; a channel that is already recording is left as it is.
+    ''' Frames then arrive through CaptureFrames.
+    ''' </summary>
+    Public Sub RecordFunctionFromDelegate(ByVal IP As String, ByVal UserName As String, ByVal Passcode As String, ByVal stream As String, ByVal Channel As String, ByVal sEndTime As String, ByVal Devicename As String, ByVal Port As String, ByVal sModelNo As String, ByVal useDDNS As String, ByVal ddns As String, ByVal sPath As String, ByVal FromScheduler As Boolean, ByVal RecordingType As String)
+        Try
+            If Common.RecCollectionDevice.Contains(Devicename + "|" + Channel) Then
+                Exit Sub
+            End If
+            Dim RecordObject As New RecordingEngineFormat
+            RecordObject.SessionID = getSessionID()
+            RecordObject.DeviceName = Devicename
+            RecordObject.DeviceModel = sModelNo
+            RecordObject.IP = IP
+            RecordObject.Port = Port
+            RecordObject.UserName = UserName
+            RecordObject.Password = Passcode
+            ' Manual requests come without a path and record to the enabled storage path.
+            RecordObject.RecordingPath = IIf(Trim(sPath) = "", StartUpMain.longPathName, sPath)
+            RecordObject.EndTime = sEndTime
+            RecordObject.Stream = stream
+            RecordObject.Channel = Channel
+            RecordObject.RecordingType = RecordingType
+            RecordObject.DeviceType = FindDeviceType(Devicename)
+            RecordObject.FPS = New FrameRate
+            RecordObject.FileName = Format(Now, "yyyyMMddHHmmss")
+            RecordObject.isFirstFramCapture = False
+            Directory.CreateDirectory(RecordObject.RecordingPath + "\Record\Recordings\" + Devicename + "\" + RecordingType & IIf(RecordObject.DeviceType = "IP Camera", "", "\CH_" & Channel + 1) & "\Recordings")
+
+            ' A new file every 15 minutes, and one check after two minutes that frames came.
+            RecordObject.TimerClassObject = New RecordingTimer
+            AddHandler RecordObject.TimerClassObject.CreateNewFile, AddressOf CreateNewRecordFile
+            AddHandler RecordObject.TimerClassObject.CheckRecordingStatus, AddressOf CheckRecordingStatus2
+            RecordObject.TimerClassObject.InitializeNewFileCreator(15, RecordObject.SessionID, True, Devicename)
+
+            ' Registered before the capture starts, because the first frame looks the session up.
+            Common.RecCollection.Add(RecordObject, RecordObject.SessionID)
+            Common.RecCollectionDevice.Add(RecordObject.SessionID, Devicename + "|" + Channel)
+            RecordObject.RecordingHandleID = AxLightWeightOcx1.CreateCaptureFrameHandler(IP, Port, RecordObject.SessionID, Channel, stream, UserName, Passcode)
+            RecordObject.RecordingActive = RecordObject.RecordingHandleID <> 0
+
+            If connectionObj.State = 0 Then
+                connectionObj.Open()
+            End If
+            Dim cmd As OleDbCommand = New OleDbCommand("Update DeviceConfig set ActiveRecording=True where DeviceName=?", connectionObj)
+            cmd.Parameters.AddWithValue("@DeviceName", Devicename)
+            cmd.ExecuteNonQuery()
+
+            If enablerecordtimerflag = True Then
+                tmrRecordingSpaceChecking.Enabled = True
+            End If
+        Catch ex As Exception
+            If Not Directory.Exists(Application.StartupPath + "\ErrorLog") Then
+                Directory.CreateDirectory(Application.StartupPath + "\ErrorLog")
+            End If
+            StartUpMain.LogFileName = Application.StartupPath & "\ErrorLog\ScheduleLog_" & Format(Today.Date, "yyyyMMdd") & ".log"
+            StartUpMain.UpdateInLogFile(ex.Message + "=" + Devicename + "==RecordFunctionFromDelegate")
+        End Try
+    End Sub
+
     Public Function FindDeviceType(ByVal DeviceName As String) As String
         Try
             Dim dtab As DataTable = New DataTable()
@@ -755,7 +816,7 @@ Public Class NotifyIcon
                     End If
                     StartUpMain.LogFileName = Application.StartupPath & "\Log\RecordingServer\RecordingServerLog_" & Format(Today.Date, "yyyyMMdd") & ".log"
                     StartUpMain.UpdateInLogFile("Recording started for : " + DeviceName)
-                    Me.Invoke(New DelegateStopRecording(AddressOf StopRecord), DeviceName, "", SessionID)
+                    Me.Invoke(New DelegateStopRecording(AddressOf StopRecord), DeviceName, "", SessionID, CType(Common.RecCollection(SessionID), RecordingEngineFormat).Channel)
                     StartUpMain.GetPrioritizedScheduledData(DeviceName)
                 End If
             End If
@@ -903,7 +964,7 @@ Public Class NotifyIcon
             ' frameTime is seconds after 01/Jan/1970; for example, 86400 gives midnight of the
             ' following day. The value is used as-is for file names and file times, with no
             ' time-zone change.
-            Dim FrameTime As Date = Microsoft.VisualBasic.DateAdd(Microsoft.VisualBasic.DateInterval.Second, e.frameTime, "01/Jan/1970")
+            Dim FrameTime As Date = Microsoft.VisualBasic.DateAdd(Microsoft.VisualBasic.DateInterval.Second, e.frameTime, CDate("01/Jan/1970"))
             ' For devices other than IP Camera, a session whose first frame is still pending
             ' starts a new file named by the frame's own time, as yyyyMMddHHmmss. Later frames
             ' keep that name and only move the modified time forward.
@@ -932,11 +993,10 @@ Public Class NotifyIcon
                 FS.Close()
                 FS.Dispose()
             End Using
-            ' This is the frame-rate file beside the recording. It uses the same name with a
-            ' trailing dot, and Windows path handling drops that dot, so the file has no
+            ' This is the frame-rate file beside the recording. It uses the same name with no
             ' extension. FileMode.Create rewrites it on every frame, so it always holds the latest
             ' rate as ASCII text.
-            Using F As New FileStream(CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).RecordingPath + "\Record\Recordings\" + CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).DeviceName + "\" + CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).RecordingType & IIf(CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).DeviceType = "IP Camera", "", "\CH_" & CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).Channel + 1) & "\Recordings\" & CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).FileName & ".", FileMode.Create)
+            Using F As New FileStream(CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).RecordingPath + "\Record\Recordings\" + CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).DeviceName + "\" + CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).RecordingType & IIf(CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).DeviceType = "IP Camera", "", "\CH_" & CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).Channel + 1) & "\Recordings\" & CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).FileName, FileMode.Create)
 
                 Dim fps As Byte() = System.Text.Encoding.ASCII.GetBytes(CType(Common.RecCollection(e.sessionID), RecordingEngineFormat).FPS.fps.ToString())
                 F.Write(fps, 0, fps.Length)
@@ -1594,7 +1654,7 @@ lab2:
 
     Public Delegate Sub DelegateDeviceReachable(ByVal data As String)
     Public Delegate Sub DelegateRecordFunction(ByVal IP As String, ByVal UserName As String, ByVal Passcode As String, ByVal stream As String, ByVal Channel As String, ByVal sEndTime As String, ByVal Devicename As String, ByVal Port As String, ByVal sModelNo As String, ByVal useDDNS As String, ByVal ddns As String, ByVal sPath As String, ByVal FromScheduler As Boolean, ByVal RecordingType As String)
-    Public Delegate Sub DelegateStopRecording(ByVal DeviceName As String)
+    Public Delegate Sub DelegateStopRecording(ByVal DeviceName As String, ByVal ConnectionLost As String, ByVal SessionID As String, ByVal Channel As String)
     Public Delegate Sub DelegatesubRequestForRecordingServerStartStop(ByVal StartStop As Boolean)
 
 End Class
