@@ -146,10 +146,10 @@ CREATE TABLE CompanyLogo (
 
 -- Users, groups and their privileges.
 CREATE TABLE UserGroupMaster (
-  UserGroupID INT PRIMARY KEY,
+  UserGroupId INT PRIMARY KEY,
   UserGroupName TEXT COLLATE NOCASE
 );
-INSERT INTO UserGroupMaster (UserGroupID, UserGroupName) VALUES (1, 'Administrator');
+INSERT INTO UserGroupMaster (UserGroupId, UserGroupName) VALUES (1, 'Administrator');
 
 CREATE TABLE UserMaster (
   UserID INT PRIMARY KEY,

@@ -46,13 +46,17 @@ Public Class ElneTec3Wrapper
     End Property
     ''' <summary>
     ''' True while the stream is to be recorded: set before StartLiveStream to record once the
-    ''' stream plays. StopRecording clears it and StartRecording sets it again.
+    ''' stream plays. StopRecording clears it; setting it again on a playing stream records again.
     ''' </summary>
     Public Property InitRecording() As Boolean
         Get
             Return _InitRecording
         End Get
         Set(ByVal value As Boolean)
+            If value = True And _InitRecording = False And _IsPlaying = True Then
+                _InitRecording = True
+                Comm.GetRecordingSettings(_IP, _Port, _UserName, _Password)
+            End If
             _InitRecording = value
         End Set
     End Property

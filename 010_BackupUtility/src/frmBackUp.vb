@@ -839,11 +839,12 @@ l_DeviceAnswer:
                     rdFrom.Close()
 
                     Dim rwMAC() As DataRow
-                    ' rwMAC(0) assumes the device's MAC is already in the target DeviceConfig. If
-                    ' it is not, the whole import stops with an error message.
+                    ' The device is remapped by MAC to its target DeviceID. rwMAC(0) assumes the
+                    ' MAC is already in the target DeviceConfig. If it is not, the whole import
+                    ' stops with an error message.
                     rwMAC = dsTo.Tables("DeviceConfig").Select("MAC='" & Replace(tmpMAC, "'", "''") & "'")
 
-                    tmpMAC = rwMAC(0).Item("MAC")
+                    lDeviceID = rwMAC(0).Item("DeviceID")
 
                     Dim i_usegrp As Integer = -1
                     Dim str_usegrp As String = ""

@@ -804,7 +804,7 @@ NextIter:
 #End Region
 
     Private Sub getCameraList()
-        For i As Integer = 0 To AxLVActiveX1.GetCameraCount
+        For i As Integer = 0 To AxLVActiveX1.GetCameraCount - 1
             _ChannelList = _ChannelList & AxLVActiveX1.GetCameraName(i) & ","
         Next
         ' Drops the trailing comma: "A,B," becomes "A,B".

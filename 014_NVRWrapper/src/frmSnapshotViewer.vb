@@ -16,8 +16,7 @@ Public Class frmSnapshotViewer
         Try
             ' Tag holds the snapshot location. The load is asynchronous, so sizing waits for
             ' LoadCompleted, and any failure leaves the designer size.
-            ' GDI+ opens the path as given, so it gets "/", which Windows also takes.
-            Me.PictureBox1.ImageLocation = Replace(Me.Tag, "\", "/")
+            Me.PictureBox1.ImageLocation = Me.Tag
         Catch ex As Exception
 
         End Try

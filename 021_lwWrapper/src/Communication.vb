@@ -48,6 +48,9 @@ Public Class Communication : Implements IDisposable
 
                 Dim Respose = ""
                 Respose = reader.ReadLine
+                ' Closed so the connection goes back to the pool; an open response holds one of
+                ' the two a host allows, and the third request would wait for ever.
+                httpResp.Close()
 
                 RaiseEvent CIDReveived(Respose, Res(0), Res(1), Res(4), 0)
             End With
@@ -95,6 +98,7 @@ Public Class Communication : Implements IDisposable
 
                     Dim Respose = ""
                     Respose = reader.ReadLine
+                    httpResp.Close()
 
                     RaiseEvent SetStreamInfoReceived(Respose, Res(6))
                 End With

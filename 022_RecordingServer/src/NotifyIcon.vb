@@ -1460,6 +1460,7 @@ lab4:
                             Dim dta3 As OleDbDataAdapter = New OleDbDataAdapter("select * from StoragePath where isEnabled=True", connectionObj)
                             dtab.Clear()
                             dta3.Fill(dtab)
+                            StartUpMain.longPathName = dtab.Rows(0)("Path")
                             Thread.Sleep(1000)
                             StartUpMain.GetPrioritizedScheduledData(True)
                             tmrRecordingSpaceChecking.Enabled = True

@@ -83,7 +83,7 @@ Public Class LwWrapperExample
         ' Raised on the Communication's thread. The tile shows its overlay until a stream comes.
         BeginInvoke(New MethodInvoker(Sub()
                                           Tile.ShowReconnectLabel(False)
-                                          If Not Tile.isFullScreen Then ViewHandle = hwdObj
+                                          If Tile.isFullScreen Then Tile.subReconnectLable(False) Else ViewHandle = hwdObj
                                       End Sub))
     End Sub
 
@@ -101,7 +101,7 @@ Public Class LwWrapperExample
         DrawFrame()
     End Sub
 
-    Private Sub Tile_FullScreen(ByVal Obj As Object, ByVal FullScreenWndHandle As IntPtr) Handles Tile.FullScreen
+    Private Sub Tile_FullScreen(ByVal Obj As Object, ByVal FullScreenWndHandle As IntPtr) Handles Tile.FullScreen, Tile.ReconnectFullScreen
         ViewHandle = FullScreenWndHandle
     End Sub
 

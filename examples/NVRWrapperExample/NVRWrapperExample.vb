@@ -44,6 +44,16 @@ Public Class NVRWrapperExample
 
     Private Sub NVR_DeviceConnected(ByVal NVRWrapper As Object) Handles NVR.DeviceConnected
         Text = "NVRWrapper - " & NVR.DeviceName & " - " & NVR.ChannelList
+        BeginInvoke(New MethodInvoker(AddressOf ShowToolbarPanel))
+    End Sub
+
+    Private Sub ShowToolbarPanel()
+        ' Under Mono the control's toolbar panel stays unmapped and unlaid once its toolbar was
+        ' hidden and shown again (Windows redoes both by itself).
+        Dim Container As ToolStripContainer = NVR.Controls(0)
+        Container.TopToolStripPanel.Hide()
+        Container.TopToolStripPanel.Show()
+        Container.PerformLayout()
     End Sub
 
     Private Sub NVR_Close_Stream(ByVal Ralrarex As Object) Handles NVR.Close_Stream

@@ -75,6 +75,7 @@ namespace System.Windows.Forms
         {
             if (instance != null || initializing || IsDisposed) return;
             instance = DeviceStandIns.Device.Create(clsid);
+            (DeviceStandIns.Device.FromOcx(instance) as IShowsOnWindow)?.ShowOn(this);
             AttachInterfaces();
             CreateSink();
         }
@@ -96,6 +97,12 @@ namespace System.Windows.Forms
                 instance = null;
             }
             base.Dispose(disposing);
+        }
+
+        /// <summary>A control that shows its picture on the host's window (the LVActiveX live view).</summary>
+        internal interface IShowsOnWindow
+        {
+            void ShowOn(Control window);
         }
 
         [AttributeUsage(AttributeTargets.Class, Inherited = false)]

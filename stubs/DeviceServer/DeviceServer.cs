@@ -236,8 +236,9 @@ class DeviceServer
                 return ret.ToString();
             case "/Live.cgi":
                 string cmd = query.ContainsKey("cmd") ? query["cmd"] : "";
-                if (cmd == "register_stream") return NewSession() + "\r\n";
-                if (cmd == "stream_ctrl") return (query.ContainsKey("stream_id") && HasSession(query["stream_id"]) ? "OK" : "ERROR") + "\r\n";
+                // One line with no line end, so a caller reading one line reads the body to its end.
+                if (cmd == "register_stream") return NewSession();
+                if (cmd == "stream_ctrl") return query.ContainsKey("stream_id") && HasSession(query["stream_id"]) ? "OK" : "ERROR";
                 return null;
         }
         return null;

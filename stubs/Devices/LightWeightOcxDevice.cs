@@ -74,8 +74,9 @@ namespace DeviceStandIns
         }
 
         /// <summary>
-        /// Downloads the archive of the added channels into the file at the path given, then
-        /// reports it complete (received = total); OnConnectionLoss when the device does not answer.
+        /// Downloads the archive of the added channels into the file at the path given, one
+        /// channel at a time, reporting ArchiveStatusEvent after each (the last with received =
+        /// total); OnConnectionLoss when the device does not answer.
         /// </summary>
         public uint StartArchiveStream(uint handle)
         {
@@ -83,26 +84,39 @@ namespace DeviceStandIns
             if (s == null) return 1;
             Run(delegate
             {
-                using (MemoryStream archive = new MemoryStream())
+                List<byte[]> frames = new List<byte[]>();
+                uint total = 0;
+                foreach (int channel in s.Channels)
                 {
-                    foreach (int channel in s.Channels)
+                    byte[] frame = FetchFrame(s.IP, s.Port, channel, s.UserName, s.Password);
+                    if (s.Closed) return;
+                    if (frame == null)
                     {
-                        byte[] frame = FetchFrame(s.IP, s.Port, channel, s.UserName, s.Password);
-                        if (s.Closed) return;
-                        if (frame == null)
-                        {
-                            Raise("OnConnectionLoss", s.SessionID, ConnectionLost);
-                            return;
-                        }
-                        archive.Write(frame, 0, frame.Length);
+                        Raise("OnConnectionLoss", s.SessionID, ConnectionLost);
+                        return;
                     }
-                    File.WriteAllBytes(s.Path, archive.ToArray());
-                    uint size = (uint)archive.Length;
-                    Raise("ArchiveStatusEvent", handle, 0, size, 0, 0u, size, size, 0);
+                    frames.Add(frame);
+                    total += (uint)frame.Length;
+                }
+                uint received = 0;
+                using (FileStream archive = new FileStream(s.Path, FileMode.Create))
+                {
+                    foreach (byte[] frame in frames)
+                    {
+                        if (s.Closed) return;
+                        archive.Write(frame, 0, frame.Length);
+                        archive.Flush();
+                        received += (uint)frame.Length;
+                        Raise("ArchiveStatusEvent", handle, 0, (uint)frame.Length, 0, 0u, received, total, 0);
+                        Thread.Sleep(ArchivePace);
+                    }
                 }
             });
             return 0;
         }
+
+        /// <summary>Time the device takes to send one channel of an archive.</summary>
+        private const int ArchivePace = 300;
 
         public void CloseArchiveStream(uint handle)
         {

@@ -4,7 +4,8 @@
 ' Responding is False for every process. Each member those projects call goes on to Mono's
 ' Process (reached through its type in the System assembly, late bound); a Mono program is named
 ' after the .exe it runs (/proc/<pid>/cmdline), and Responding is read from the process state
-' (/proc/<pid>/stat: stopped, traced, zombie or dead is not responding).
+' (/proc/<pid>/stat: stopped, traced, zombie or dead is not responding). A program is started by
+' its path with "/" for the code's "\", so that Mono finds its assemblies beside it.
 Option Strict Off
 
 Imports System.IO
@@ -51,17 +52,26 @@ Namespace Global.System.Diagnostics
         End Function
 
         Public Shared Function Start(ByVal fileName As String) As Process
-            Dim monoPrc As Object = CallShared("Start", fileName)
+            Dim monoPrc As Object = CallShared("Start", LocalPath(fileName))
             Return If(monoPrc Is Nothing, Nothing, New Process(monoPrc))
         End Function
 
         Public Shared Function Start(ByVal fileName As String, ByVal arguments As String) As Process
-            Dim monoPrc As Object = CallShared("Start", fileName, arguments)
+            Dim monoPrc As Object = CallShared("Start", LocalPath(fileName), arguments)
             Return If(monoPrc Is Nothing, Nothing, New Process(monoPrc))
         End Function
 
         Public Function Start() As Boolean
+            prc.StartInfo.FileName = LocalPath(prc.StartInfo.FileName)
             Return prc.Start()
+        End Function
+
+        ''' <summary>
+        ''' The program's path with the code's backslashes made "/": Mono looks for the assemblies
+        ''' of a program it starts beside the path as given.
+        ''' </summary>
+        Private Shared Function LocalPath(ByVal fileName As String) As String
+            Return fileName.Replace("\", Path.DirectorySeparatorChar)
         End Function
 
         Public ReadOnly Property StartInfo() As ProcessStartInfo

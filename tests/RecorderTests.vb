@@ -1,0 +1,170 @@
+Imports System.Diagnostics
+Imports System.Net.Sockets
+
+' The device stand-in server the Recorders of these tests record from, on a port of its own.
+Public Class RecorderDeviceServer
+    Implements IDisposable
+    Public Const Port As Integer = 18097
+    Private ReadOnly server As Process
+
+    Public Sub New()
+        server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DeviceServer.exe") & """ " & Port) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        RecorderTests.WaitFor(Function() Listening(), 20)
+    End Sub
+
+    Private Shared Function Listening() As Boolean
+        Try
+            Using c As New TcpClient("127.0.0.1", Port)
+                Return True
+            End Using
+        Catch ex As SocketException
+            Return False
+        End Try
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not server.HasExited Then server.Kill()
+        server.Dispose()
+    End Sub
+End Class
+
+' Recorder.exe is started as RecordingServer starts it (022 StartUpMain.vb:242), each time in an
+' install folder of its own (a copy of the programs and of Config\Para.apl), so that its xz.ef,
+' its storage paths and its database changes stay its own.
+Public Class RecorderTests
+    Implements IClassFixture(Of RecorderDeviceServer), IDisposable
+
+    Private ReadOnly install As String = Path.Combine(Path.GetTempPath(), "recorder" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly store1 As String = Path.Combine(install, "store1")
+    Private ReadOnly store2 As String = Path.Combine(install, "store2")
+    Private recorder As Process
+
+    Public Sub New()
+        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Directory.CreateDirectory(Path.Combine(install, "Config"))
+        For Each f As String In Directory.GetFiles(bin, "*.dll").Concat({Path.Combine(bin, "Recorder.exe")})
+            File.Copy(f, Path.Combine(install, Path.GetFileName(f)))
+        Next
+        File.Copy(Path.Combine(bin, "Config", "Para.apl"), Path.Combine(install, "Config", "Para.apl"))
+        Sql("delete from StoragePath")
+        Sql("insert into StoragePath (srno, Path, isEnabled, minspace, releasespace) values (1, @p0, 1, @p1, 1)", store1, 0)
+        Sql("delete from schedules")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If recorder IsNot Nothing Then
+            If Not recorder.HasExited Then recorder.Kill()
+            recorder.WaitForExit(10000)
+        End If
+        Directory.Delete(install, True)
+    End Sub
+
+    Private Function Arg(ByVal stream As Integer, ByVal channel As Integer, ByVal endTime As String, ByVal deviceName As String, ByVal model As String) As String
+        Return "Recording|127.0.0.1|admin|1234|" & stream & "|" & channel & "|" & endTime & "|" & deviceName & "|" & RecorderDeviceServer.Port & "|" & model & "|False||" & install
+    End Function
+
+    Private Sub StartRecorder(ByVal argument As String)
+        Dim exe As String = Path.Combine(install, "Recorder.exe")
+        recorder = Process.Start(New ProcessStartInfo("mono", """" & exe & """" & If(argument Is Nothing, "", " """ & argument & """")) With {.UseShellExecute = False})
+    End Sub
+
+    Private Function Sql(ByVal command As String, ByVal ParamArray values() As Object) As Object
+        Dim sqlite As Reflection.Assembly = Reflection.Assembly.Load("Mono.Data.Sqlite, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756")
+        Dim cn As Object = Activator.CreateInstance(sqlite.GetType("Mono.Data.Sqlite.SqliteConnection"), "Data Source=" & Path.Combine(install, "Config", "Para.apl"))
+        cn.Open()
+        Try
+            Dim cmd As Object = cn.CreateCommand()
+            cmd.CommandText = command
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return cmd.ExecuteScalar()
+        Finally
+            cn.Close()
+        End Try
+    End Function
+
+    Private Shared Function Recordings(ByVal folder As String) As String()
+        If Not Directory.Exists(folder) Then Return New String() {}
+        Return Directory.GetFiles(folder, "*.evf")
+    End Function
+
+    Friend Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition()
+            If Date.Now > until Then Return False
+            Threading.Thread.Sleep(250)
+        Loop
+        Return True
+    End Function
+
+    ' (a) and (b): an EVS200A is an ElneTec2 encoder recording per channel; channel 1 goes to
+    ' Schedule\Channel2 under the enabled storage path, in a folder named after the device ("$" in
+    ' the argument is a space). xz.ef in the install folder stops it and ends the program.
+    <Fact>
+    Public Sub ElneTec2RecordsIntoStoragePathUntilXzEf()
+        StartRecorder(Arg(1, 1, "23:59", "Gate$Two", "EVS200A"))
+        Dim folder As String = Path.Combine(store1, "Dordalia", "Gate Two", "Schedule", "Channel2")
+        Assert.True(WaitFor(Function() Recordings(folder).Any(Function(f) New FileInfo(f).Length > 0), 40), "no recording in " & folder)
+        Assert.False(recorder.HasExited)
+        File.Create(Path.Combine(install, "xz.ef")).Close()
+        Assert.True(recorder.WaitForExit(60000), "still running after xz.ef")
+    End Sub
+
+    ' (a) The EVS410 is the ElneTec3 model: recorded by the ElneTec3 wrapper, per channel.
+    <Fact>
+    Public Sub ElneTec3RecordsPerChannel()
+        StartRecorder(Arg(0, 2, "23:59", "Encoder", "EVS410"))
+        Dim folder As String = Path.Combine(store1, "Dordalia", "Encoder", "Schedule", "Channel3")
+        Assert.True(WaitFor(Function() Recordings(folder).Any(Function(f) New FileInfo(f).Length > 0), 40), "no recording in " & folder)
+    End Sub
+
+    ' (b) A schedule of today still running makes the Recorder watch the end time it was started
+    ' with; once that is reached it stops and ends.
+    <Fact>
+    Public Sub StopsAtScheduleEndTime()
+        Sql("insert into schedules (DeviceId, Days, StartTime, EndTime, ActionRec, Base, Channel, Stream, ScheduleEnabled) values ((select min(DeviceID) from DeviceConfig), @p0, '1899-12-30 00:00:00', '1899-12-30 23:59:00', 'Recording', 'Normal', 0, 0, 1)", Date.Now.ToString("ddd", New Globalization.CultureInfo("en-US")))
+        StartRecorder(Arg(0, 0, Date.Now.ToString("HH:mm"), "Encoder", "EVS410"))
+        Assert.True(recorder.WaitForExit(60000), "still running after its end time")
+    End Sub
+
+    ' (c) When the enabled path has no room, Timer3 enables the first path with room and records
+    ' there.
+    <Fact>
+    Public Sub DiskFullSwitchesToStoragePathWithRoom()
+        Sql("update StoragePath set minspace = 100000000")
+        Sql("insert into StoragePath (srno, Path, isEnabled, minspace, releasespace) values (2, @p0, 0, 0, 1)", store2)
+        StartRecorder(Arg(0, 0, "23:59", "Cam", "EAN900"))
+        Dim folder As String = Path.Combine(store2, "Dordalia", "Cam", "Schedule")
+        Assert.True(WaitFor(Function() Recordings(folder).Any(), 60), "no recording in " & folder)
+        Assert.Equal(2, CInt(Sql("select srno from StoragePath where isEnabled = 1")))
+        Assert.Equal(1L, CLng(Sql("select count(*) from StoragePath where isEnabled = 1")))
+    End Sub
+
+    ' (c) When no path has room and Overwritefiles allows it, Timer3 deletes the oldest recordings
+    ' until the release space is free, logs each deletion, and records again.
+    <Fact>
+    Public Sub DiskFullWithoutRoomDeletesOldestRecordings()
+        Sql("update StoragePath set minspace = 100000000")
+        Sql("update Overwritefiles set Overwrite = 1")
+        Dim old As String = Path.Combine(store1, "Dordalia", "Old", "old.evf")
+        Directory.CreateDirectory(Path.GetDirectoryName(old))
+        File.WriteAllBytes(old, New Byte(1500000) {})
+        File.SetLastWriteTime(old, Date.Now.AddDays(-2))
+        StartRecorder(Arg(0, 0, "23:59", "Cam", "EAN900"))
+        Assert.True(WaitFor(Function() Not File.Exists(old), 60), "oldest recording not deleted")
+        Assert.Contains(old, File.ReadAllText(Path.Combine(install, "DeleteFilesLogRecord.txt")))
+        Dim folder As String = Path.Combine(store1, "Dordalia", "Cam", "Schedule")
+        Assert.True(WaitFor(Function() Recordings(folder).Count() >= 2, 20), "not recording again")
+    End Sub
+
+    ' (d) Without its argument, or with one short of fields, the program ends without recording.
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData("Recording|127.0.0.1|admin|1234|0")>
+    Public Sub BadArgumentEnds(ByVal argument As String)
+        StartRecorder(argument)
+        Assert.True(recorder.WaitForExit(20000), "still running")
+        Assert.False(Directory.Exists(store1))
+    End Sub
+End Class
