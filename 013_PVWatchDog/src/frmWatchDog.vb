@@ -183,7 +183,7 @@ Public Class frmWatchDog
                 Dim objFileInfo() As FileInfo
                 If counter1 = 2 Then
                     For dd As Integer = 0 To SearchStorageDT.Rows.Count - 1
-                        Dim StorageFolder As New DirectoryInfo(SearchStorageDT.Rows(dd)("path") & "\Everfocus")
+                        Dim StorageFolder As New DirectoryInfo(SearchStorageDT.Rows(dd)("path") & "\Dordalia")
                         If StorageFolder.Exists Then
                             objFileInfo = StorageFolder.GetFiles("*.*v*", SearchOption.AllDirectories)
                             For Each temp As FileInfo In objFileInfo
@@ -218,7 +218,7 @@ Public Class frmWatchDog
                     Dim SearchDT1 As New DataTable
                     SearchDT1.Clear()
                     SearchDA1.Fill(SearchDT1)
-                    Dim EverfocusFolder As New DirectoryInfo(SearchDT1.Rows(0)("path") & "\Everfocus")
+                    Dim EverfocusFolder As New DirectoryInfo(SearchDT1.Rows(0)("path") & "\Dordalia")
                     Dim Eachdrive As New DirectoryInfo(SearchDT1.Rows(0)("path"))
                     Dim EachDriveInfo As New DriveInfo(Eachdrive.Root.ToString)
                     Dim EverfocusInfo() As FileInfo
