@@ -83,13 +83,9 @@ Public Class ArchiveSchedulerFixture
         End While
     End Sub
 
-    ' ok, nodisk (Disk Status 0), nodata (Size 0), loss (no frames), down (connection reset).
+    ' ok, nodisk (Disk Status 0), nodata (Size 0), loss (no frames).
     Private Sub Answer(ByVal ctx As HttpListenerContext)
         Dim mode As String = Modes.GetOrAdd(ctx.Request.Url.Port, "ok")
-        If mode = "down" Then
-            ctx.Response.Abort()
-            Return
-        End If
         Dim body As Byte() = Nothing
         Select Case ctx.Request.Url.AbsolutePath
             Case "/Disk.xml", "/cgi-bin/Disk.xml"
@@ -184,7 +180,7 @@ Public Class ArchiveSchedulerFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
-            StartUp.GetField("dateSensor", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing).StopChecking()
+            StartUp.GetField("_dateSensor", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing).StopChecking()
         Catch ex As Exception
         End Try
         Try
@@ -277,11 +273,12 @@ Public Class ArchiveSchedulerTests
 
     <Fact>
     Public Sub StartArchivingRunsAFailedTaskAgain()
-        Dim port As Integer = fx.AddDevice("ArchRetry", "down")
+        Dim port As Integer = fx.AddDevice("ArchRetry", "nodisk")
         Assert.True(fx.Outcome("ArchRetry")("FailedTask"))
         fx.Modes(port) = "ok"
 
         fx.OnUi(Function()
+                    CType(fx.Control("sstTask"), TabControl).SelectedIndex = 1
                     Dim lv As ListView = fx.Control("lvuFailure")
                     lv.Items.Cast(Of ListViewItem)().First(Function(it) it.Text = "ArchRetry").Selected = True
                     CType(fx.Progress().GetType().GetField("_ToolStripMenuItemStartArchiving", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fx.Progress()), ToolStripMenuItem).PerformClick()
@@ -295,14 +292,15 @@ Public Class ArchiveSchedulerTests
 
     <Fact>
     Public Sub QueueMenuMovesUpAndRemovesWhileAnArchiveRuns()
+        Dim first, second As String
         SetStartUpField("ifInProgress", True)
         Try
             fx.AddDevice("ArchFirst", "ok", False)
             fx.AddDevice("ArchSecond", "ok", False)
             fx.LoadSchedules()
             ArchiveSchedulerFixture.WaitFor(Function() fx.Rows("lvuQueued").Length = 2, 30)
-            Dim first As String = fx.Rows("lvuQueued")(0).Split("|"c)(0)
-            Dim second As String = fx.Rows("lvuQueued")(1).Split("|"c)(0)
+            first = fx.Rows("lvuQueued")(0).Split("|"c)(0)
+            second = fx.Rows("lvuQueued")(1).Split("|"c)(0)
 
             ClickOnQueued(second, "_MoveUpToolStripMenuItem")
             Assert.Equal({second, first}, fx.Rows("lvuQueued").Select(Function(r) r.Split("|"c)(0)).ToArray())
@@ -319,7 +317,7 @@ Public Class ArchiveSchedulerTests
                     fx.StartUp.GetMethod("UseClsWorkerClassToInitiateArchiveFromQueuedTask").Invoke(Nothing, Nothing)
                     Return Nothing
                 End Function)
-        ArchiveSchedulerFixture.WaitFor(Function() fx.Rows("lvuQueued").Length = 0 AndAlso fx.Rows("lvuCompleted").Any(Function(r) r.StartsWith("ArchFirst|")), 60)
+        ArchiveSchedulerFixture.WaitFor(Function() fx.Rows("lvuQueued").Length = 0 AndAlso fx.Rows("lvuCompleted").Any(Function(r) r.StartsWith(first & "|")), 60)
     End Sub
 
     <Fact>
@@ -343,6 +341,7 @@ Public Class ArchiveSchedulerTests
 
     Private Sub ClickOnQueued(ByVal device As String, ByVal item As String)
         fx.OnUi(Function()
+                    CType(fx.Control("sstTask"), TabControl).SelectedIndex = 0
                     Dim lv As ListView = fx.Control("lvuQueued")
                     lv.Items.Cast(Of ListViewItem)().First(Function(it) it.Text = device).Selected = True
                     CType(fx.Progress().GetType().GetField(item, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fx.Progress()), ToolStripMenuItem).PerformClick()

@@ -4,16 +4,19 @@ Imports SharedInterfaces
 
 ' RecordingServer (022) as the user and the client program meet it: RecordingServer.exe runs in an
 ' install folder of its own (the programs of bin/ with a copy of the shipped Config), against the
-' device stand-in server on port 18096 and the client program's stand-in CMS.exe, and is driven
+' device stand-in server on a port of its own and the client program's stand-in CMS.exe, and is driven
 ' through its schedules, its IPC service and its clock.
 Public Class RecordingServerTests
     Implements IDisposable
 
-    Private Const DevicePort As Integer = 18096
+    ' A port of its own for each test's device server: the last one's may still be held a while.
+    Private Shared lastPort As Integer = 18960
+    Private ReadOnly DevicePort As Integer = Interlocked.Increment(lastPort)
     Private ReadOnly install As String = Path.Combine(Path.GetTempPath(), "rs" & Guid.NewGuid().ToString("N"))
     Private ReadOnly started As New List(Of Process)
     Private ReadOnly cmsLines As New List(Of String)
     Private server As Process
+    Private proxy As String
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(install, "Config"))
@@ -50,7 +53,7 @@ Public Class RecordingServerTests
         File.Delete("/tmp/IPChannelName")
         File.Delete("/tmp/myClientStartRecording")
         Try
-            Directory.Delete(install, True)
+            If Environment.GetEnvironmentVariable("RS_KEEP") Is Nothing Then Directory.Delete(install, True)
         Catch ex As Exception
         End Try
     End Sub
@@ -59,12 +62,15 @@ Public Class RecordingServerTests
         Return Path.Combine(install, name)
     End Function
 
-    Private Function Start(ByVal exe As String, ByVal args As String, Optional ByVal fakeStart As String = Nothing) As Process
-        Dim info As New ProcessStartInfo(If(fakeStart Is Nothing, "mono", "faketime"), If(fakeStart Is Nothing, "", "-f ""@" & fakeStart & """ mono ") & """" & exe & """ " & args)
+    ''' <summary>Starts a program of the suite; with fakeNow, on a clock that reads fakeNow now and runs on from there.</summary>
+    Private Function Start(ByVal exe As String, ByVal args As String, Optional ByVal fakeNow As Date? = Nothing) As Process
+        Dim info As New ProcessStartInfo(If(fakeNow.HasValue, "faketime", "mono"), If(fakeNow.HasValue, "-f """ & CLng((fakeNow.Value - Now).TotalSeconds).ToString("+0;-0") & "s"" mono ", "") & """" & exe & """ " & args)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         info.EnvironmentVariables("DONT_FAKE_MONOTONIC") = "1"
+        info.EnvironmentVariables("FAKETIME_DONT_FAKE_MONOTONIC") = "1"
+        If proxy IsNot Nothing Then info.EnvironmentVariables("http_proxy") = proxy
         Dim p As Process = Process.Start(info)
         AddHandler p.OutputDataReceived, Sub(s, e)
                                              If e.Data IsNot Nothing Then SyncLock cmsLines : cmsLines.Add(e.Data) : End SyncLock
@@ -74,10 +80,10 @@ Public Class RecordingServerTests
     End Function
 
     ''' <summary>Starts the client program's stand-in and RecordingServer, and waits until it serves IPC.</summary>
-    Private Sub StartServer(Optional ByVal fakeStart As String = Nothing)
+    Private Sub StartServer(Optional ByVal fakeNow As Date? = Nothing)
         started.Add(Start(Path.Combine(install, "CMS.exe"), ""))
         WaitUntil(Function() Heard("CMS stand-in serving"), 20)
-        server = Start(Path.Combine(install, "RecordingServer.exe"), "", fakeStart)
+        server = Start(Path.Combine(install, "RecordingServer.exe"), "", fakeNow)
         started.Add(server)
         WaitUntil(Function() Heard("RunStatus(""Start"", ""RecordingServer"")"), 40)
     End Sub
@@ -187,7 +193,7 @@ Public Class RecordingServerTests
         Dim fakeNow As Date = Today.AddHours(10).AddSeconds(45)
         Schedule(2, fakeNow, "10:00", "10:01", 0)
         Schedule(1, fakeNow, "10:00", "10:01", 1)
-        StartServer(fakeNow.ToString("yyyy-MM-dd HH:mm:ss"))
+        StartServer(fakeNow)
         Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
         Dim dvr As String = Path.Combine(Store("Storage"), "Record", "Recordings", "DVR1", "Schedule", "CH_2", "Recordings")
         WaitUntil(Function() Recordings(camera).Length > 0 AndAlso Recordings(dvr).Length > 0, 20)
@@ -255,6 +261,8 @@ Public Class RecordingServerTests
             Assert.True(File.Exists(marker))
         Finally
             tray.Dispose()
+            ' Mono finalizes the tray icon whose form was disposed; done here while X is still there.
+            GC.Collect() : GC.WaitForPendingFinalizers()
             If Not hadMarker Then File.Delete(marker)
         End Try
 
@@ -339,7 +347,11 @@ Public Class RecordingServerTests
         WaitUntil(Function() Heard("ReceiveRecordingServerStatus(""Stop"")"), 10)
         Assert.True(Heard("ReceiveRecordingServerStatus(""Stop"")"))
 
-        rs.RunStatus("Stop", "RecordingServer")
+        ' The watchdog's request: RecordingServer ends inside the call, so the call does not return.
+        Try
+            rs.RunStatus("Stop", "RecordingServer")
+        Catch ex As Runtime.Remoting.RemotingException
+        End Try
         Assert.True(server.WaitForExit(20000))
         Assert.Contains("Recording server stopped by Watch dog", LogText("Log"))
     End Sub
@@ -380,12 +392,25 @@ Public Class RecordingServerTests
     <Fact>
     Public Sub DateChangeLoadsTheNewDaysSchedules()
         Schedule(2, Today.AddDays(1), "00:00", "23:59", 0)
-        StartServer(Today.ToString("yyyy-MM-dd") & " 23:59:45")
+        StartServer(Today.AddDays(1).AddSeconds(-15))
         Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
         Assert.Empty(Recordings(camera))
         WaitUntil(Function() Recordings(camera).Length > 0, 40)
         Assert.Single(Recordings(camera))
         Assert.StartsWith(Today.AddDays(1).ToString("yyyyMMdd"), Path.GetFileName(Recordings(camera)(0)))
+    End Sub
+
+    ' Job 8: a device reached through its DDNS name is resolved by frmResolveHost (the device server
+    ' stands in for the DDNS service as the HTTP proxy) and recorded at the address it resolves to.
+    <Fact>
+    Public Sub DdnsDeviceIsRecordedAtItsResolvedAddress()
+        Sql("update DeviceConfig set IP='', Port=0, UseDDNS=1, DDNS='camera1' where DeviceName='Camera1'")
+        Schedule(2, Today, "00:00", "23:59", 0)
+        proxy = "http://127.0.0.1:" & DevicePort
+        StartServer()
+        Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
+        WaitUntil(Function() Recordings(camera).Length > 0, 30)
+        Assert.Single(Recordings(camera))
     End Sub
 
     ' The shipped model list: each device of the shipped database has its wrapper, and each

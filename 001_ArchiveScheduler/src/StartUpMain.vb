@@ -104,13 +104,17 @@ Module StartUpMain
             Next
 
             ' Paragon960 models (Protocol 5) answer under /cgi-bin/.
-            Dim xmlDoc As New XmlDocument
-            xmlDoc.Load(ParaAplPath & "Deviceconfig.dev")
-            For Each node As XmlNode In xmlDoc.SelectNodes("/DeviceList/Device")
-                If Common.getACKValueOf(node.OuterXml, "Protocol") = "5" Then
-                    General.col960Series.Add("Paragon960", Common.getACKValueOf(node.OuterXml, "Model"))
-                End If
-            Next
+            Try
+                Dim xmlDoc As New XmlDocument
+                xmlDoc.Load(ParaAplPath & "Deviceconfig.dev")
+                For Each node As XmlNode In xmlDoc.SelectNodes("/DeviceList/Device")
+                    If Common.getACKValueOf(node.OuterXml, "Protocol") = "5" Then
+                        General.col960Series.Add("Paragon960", Common.getACKValueOf(node.OuterXml, "Model"))
+                    End If
+                Next
+            Catch ex As Exception
+                UpdateInLogFile(ex.Message & "==Deviceconfig.dev")
+            End Try
 
             Dim dt As New DataTable
             Dim adpPath As New OleDbDataAdapter("select * from StoragePath where isEnabled=True", connectionObj)

@@ -946,6 +946,7 @@ Public Class NotifyIcon
 
         End Try
         Me.NotifyIcon1.Icon = Nothing
+        Me.NotifyIcon1.Dispose()
         End
     End Sub
 

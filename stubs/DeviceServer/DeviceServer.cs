@@ -91,6 +91,20 @@ class DeviceServer
                 int c = l.IndexOf(':');
                 if (c > 0) headers[l.Substring(0, c).Trim()] = l.Substring(c + 1).Trim();
             }
+            Uri proxied;
+            if (target.StartsWith("http://") && Uri.TryCreate(target, UriKind.Absolute, out proxied))
+            {
+                // Asked as an HTTP proxy (http_proxy pointing here): a device's DDNS name is
+                // resolved to this device by a redirect; an address of this machine is served.
+                if (!proxied.IsLoopback)
+                {
+                    Write(net, Encoding.ASCII.GetBytes("HTTP/1.1 302 Found\r\nLocation: http://127.0.0.1:" + port + "/\r\nConnection: close\r\n\r\n"));
+                    Log(method + " " + target + " -> 302 (DDNS name of this device)");
+                    client.Close();
+                    return;
+                }
+                target = proxied.PathAndQuery;
+            }
             string path = target.Split('?')[0];
             var query = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
             if (target.Contains("?"))

@@ -27,7 +27,11 @@ Namespace Global.System.Diagnostics
         End Sub
 
         Private Shared Function CallShared(ByVal name As String, ByVal ParamArray args() As Object) As Object
-            Return MonoProcess.InvokeMember(name, BindingFlags.InvokeMethod Or BindingFlags.Public Or BindingFlags.Static, Nothing, Nothing, args)
+            Try
+                Return MonoProcess.InvokeMember(name, BindingFlags.InvokeMethod Or BindingFlags.Public Or BindingFlags.Static, Nothing, Nothing, args)
+            Catch ex As TargetInvocationException
+                Throw ex.InnerException
+            End Try
         End Function
 
         Private Shared Function Wrap(ByVal monoPrcs As Array) As Process()
@@ -133,8 +137,12 @@ Namespace Global.System.Diagnostics
 
         Private Function ProgramName() As String
             Dim exe As String = MonoProgram()
-            If exe Is Nothing Then Return prc.ProcessName
-            Return Path.GetFileNameWithoutExtension(exe)
+            If exe IsNot Nothing Then Return Path.GetFileNameWithoutExtension(exe)
+            Try
+                Return prc.ProcessName
+            Catch ex As InvalidOperationException
+                Return ""   ' the process ended during the lookup
+            End Try
         End Function
 
         ''' <summary>For a program run by Mono, the file name of the first .exe on its command line.</summary>
