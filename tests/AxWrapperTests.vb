@@ -19,34 +19,10 @@ Public Class AxWrapperTests
 
     ' bin/DeviceServer.exe on a port of its own, for the tests of this class.
     Public Class DeviceServer
-        Implements IDisposable
-        Public ReadOnly Port As Integer = 18094
-        Private ReadOnly proc As System.Diagnostics.Process
+        Inherits DeviceServerProcess
 
         Public Sub New()
-            proc = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(Application.StartupPath, "DeviceServer.exe") & """ " & Port) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
-            Dim until As Date = Now.AddSeconds(20)
-            Do
-                Try
-                    Using c As New TcpClient("127.0.0.1", Port)
-                    End Using
-                    Exit Do
-                Catch ex As SocketException
-                    If Now > until Then Throw
-                    Thread.Sleep(100)
-                End Try
-            Loop
-        End Sub
-
-        Public Sub SetOnline(ByVal online As Boolean)
-            Using w As New WebClient
-                w.DownloadString("http://127.0.0.1:" & Port & "/Control/" & If(online, "Online", "Offline"))
-            End Using
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            proc.Kill()
-            proc.WaitForExit()
+            MyBase.New(18094)
         End Sub
     End Class
 

@@ -9,35 +9,11 @@ Imports System.Threading
 
 ' bin/DeviceServer.exe on port 18113 for the live-view tests.
 Public Class LiveViewDeviceServer
-    Implements IDisposable
-    Public Const Port As Integer = 18113
-    Private ReadOnly proc As Process
+    Inherits DeviceServerProcess
+    Public Shadows Const Port As Integer = 18113
 
     Public Sub New()
-        proc = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Application.StartupPath, "DeviceServer.exe") & """ " & Port) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
-        proc.BeginOutputReadLine()
-        Dim until As Date = Now.AddSeconds(20)
-        Do
-            Try
-                Using c As New TcpClient("127.0.0.1", Port)
-                End Using
-                Exit Do
-            Catch ex As SocketException
-                If Now > until Then Throw
-                Thread.Sleep(100)
-            End Try
-        Loop
-    End Sub
-
-    Public Sub SetOnline(ByVal online As Boolean)
-        Using w As New WebClient
-            w.DownloadString("http://127.0.0.1:" & Port & "/Control/" & If(online, "Online", "Offline"))
-        End Using
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        proc.Kill()
-        proc.WaitForExit()
+        MyBase.New(Port)
     End Sub
 End Class
 

@@ -3,28 +3,11 @@ Imports System.Net.Sockets
 
 ' The device stand-in server the Recorders of these tests record from, on a port of its own.
 Public Class RecorderDeviceServer
-    Implements IDisposable
-    Public Const Port As Integer = 18097
-    Private ReadOnly server As Process
+    Inherits DeviceServerProcess
+    Public Shadows Const Port As Integer = 18097
 
     Public Sub New()
-        server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DeviceServer.exe") & """ " & Port) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
-        RecorderTests.WaitFor(Function() Listening(), 20)
-    End Sub
-
-    Private Shared Function Listening() As Boolean
-        Try
-            Using c As New TcpClient("127.0.0.1", Port)
-                Return True
-            End Using
-        Catch ex As SocketException
-            Return False
-        End Try
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Not server.HasExited Then server.Kill()
-        server.Dispose()
+        MyBase.New(Port)
     End Sub
 End Class
 

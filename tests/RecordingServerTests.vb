@@ -64,12 +64,10 @@ Public Class RecordingServerTests
 
     ''' <summary>Starts a program of the suite; with fakeNow, on a clock that reads fakeNow now and runs on from there.</summary>
     Private Function Start(ByVal exe As String, ByVal args As String, Optional ByVal fakeNow As Date? = Nothing) As Process
-        Dim info As New ProcessStartInfo(If(fakeNow.HasValue, "faketime", "mono"), If(fakeNow.HasValue, "-f """ & CLng((fakeNow.Value - Now).TotalSeconds).ToString("+0;-0") & "s"" mono ", "") & """" & exe & """ " & args)
+        Dim info As New ProcessStartInfo(If(fakeNow.HasValue, "datefudge", "mono"), If(fakeNow.HasValue, """" & fakeNow.Value.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & """ mono ", "") & """" & exe & """ " & args)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.EnvironmentVariables("MONO_IOMAP") = "all"
-        info.EnvironmentVariables("DONT_FAKE_MONOTONIC") = "1"
-        info.EnvironmentVariables("FAKETIME_DONT_FAKE_MONOTONIC") = "1"
         If proxy IsNot Nothing Then info.EnvironmentVariables("http_proxy") = proxy
         Dim p As Process = Process.Start(info)
         AddHandler p.OutputDataReceived, Sub(s, e)
