@@ -49,11 +49,8 @@ Public Class RecordingServerTests
             Catch ex As Exception
             End Try
         Next
-        ' Killed IPC servers leave their sockets behind.
-        File.Delete("/tmp/IPChannelName")
-        File.Delete("/tmp/myClientStartRecording")
         Try
-            If Environment.GetEnvironmentVariable("RS_KEEP") Is Nothing Then Directory.Delete(install, True)
+            Directory.Delete(install, True)
         Catch ex As Exception
         End Try
     End Sub

@@ -300,8 +300,12 @@ class DeviceServer
     static bool HasSession(string id) { lock (Sessions) return Sessions.Contains(id); }
 
     // A small JPEG with the channel and the time on it, so each frame differs.
+    // libgdiplus draws one picture at a time.
+    static readonly object drawing = new object();
+
     static byte[] Frame(string channel)
     {
+        lock (drawing)
         using (var bitmap = new Bitmap(160, 120))
         using (Graphics g = Graphics.FromImage(bitmap))
         using (var font = new Font(FontFamily.GenericSansSerif, 10))
