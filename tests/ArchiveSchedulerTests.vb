@@ -184,7 +184,12 @@ Public Class ArchiveSchedulerFixture
         Catch ex As Exception
         End Try
         Try
-            Progress().Invoke(New MethodInvoker(AddressOf Application.ExitThread))
+            ' The tray icon goes with the UI thread: left to its finalizer, it fails at the exit.
+            Progress().Invoke(New MethodInvoker(Sub()
+                                                    Dim tray As Form = Application.OpenForms("Form1")
+                                                    CType(tray.GetType().GetProperty("NotifyIcon1", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tray), IDisposable).Dispose()
+                                                    Application.ExitThread()
+                                                End Sub))
         Catch ex As Exception
         End Try
         Try
