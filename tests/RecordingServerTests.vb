@@ -265,11 +265,14 @@ Public Class RecordingServerTests
         Dim oldLog As String = Path.Combine(logDir, "RecordingServerLog_20010102.log")
         File.WriteAllText(oldLog, "first line" & vbLf & "camera one" & vbLf & "camera two" & vbLf)
         Dim viewer As New RecordingServer.ViewLog
+        Dim shown As Boolean = False
+        AddHandler viewer.Shown, Sub() shown = True
         Try
             viewer.Show()
             Dim text As RichTextBox = Member(Of RichTextBox)(viewer, "txtLogs")
             Dim today As String = Path.Combine(logDir, "RecordingServerLog_" & Format(Now, "yyyyMMdd") & ".log")
-            Pump(Function() text.Text = File.ReadAllText(today))
+            ' Shown sets the picker to today: the other date is chosen only after it.
+            Pump(Function() shown AndAlso text.Text = File.ReadAllText(today))
             Assert.Contains("Recording server manually stopped.", text.Text)
 
             Member(Of DateTimePicker)(viewer, "DTP1").Value = #1/2/2001#
