@@ -265,14 +265,15 @@ Public Class RecordingServerTests
         Dim oldLog As String = Path.Combine(logDir, "RecordingServerLog_20010102.log")
         File.WriteAllText(oldLog, "first line" & vbLf & "camera one" & vbLf & "camera two" & vbLf)
         Dim viewer As New RecordingServer.ViewLog
-        Dim shown As Boolean = False
-        AddHandler viewer.Shown, Sub() shown = True
+        Dim text As RichTextBox = Member(Of RichTextBox)(viewer, "txtLogs")
+        Dim today As String = Path.Combine(logDir, "RecordingServerLog_" & Format(Now, "yyyyMMdd") & ".log")
+        Dim todayLoads As Integer = 0
+        AddHandler text.TextChanged, Sub() If text.Text = File.ReadAllText(today) Then todayLoads += 1
         Try
             viewer.Show()
-            Dim text As RichTextBox = Member(Of RichTextBox)(viewer, "txtLogs")
-            Dim today As String = Path.Combine(logDir, "RecordingServerLog_" & Format(Now, "yyyyMMdd") & ".log")
-            ' Shown sets the picker to today: the other date is chosen only after it.
-            Pump(Function() shown AndAlso text.Text = File.ReadAllText(today))
+            ' Today's log is loaded twice, by Load's thread and by Shown setting the picker to today:
+            ' the other date is chosen only after both.
+            Pump(Function() todayLoads >= 2)
             Assert.Contains("Recording server manually stopped.", text.Text)
 
             Member(Of DateTimePicker)(viewer, "DTP1").Value = #1/2/2001#
@@ -322,8 +323,11 @@ Public Class RecordingServerTests
 
         rs.SendRecordingCommandforStartStop("DVR1", "DVR", "127.0.0.1", DevicePort.ToString(), "admin", "1234", "ELR4D", 0, "Manual", False, "2")
         WaitUntil(Function() LogText("Log").Contains("Recording stopped for Device Name : DVR1"), 10)
-        rs.RequestRecordingStatusWithRecordingType("DVR1", "2")
-        WaitUntil(Function() Heard("ReceiveRecordingStatusWithRecordingType(""DVR1"", ""Manual"", False, ""2"")"), 10)
+        ' The session leaves the server's collection just after that log line: asked until it has.
+        WaitUntil(Function()
+                      rs.RequestRecordingStatusWithRecordingType("DVR1", "2")
+                      Return Heard("ReceiveRecordingStatusWithRecordingType(""DVR1"", ""Manual"", False, ""2"")")
+                  End Function, 10)
         Assert.True(Heard("ReceiveRecordingStatusWithRecordingType(""DVR1"", ""Manual"", False, ""2"")"))
 
         rs.RecordScheduleChange("Camera1", "0")
