@@ -199,7 +199,8 @@ Public Class RecordingServerTests
         Assert.Single(Recordings(dvr))
         Assert.Equal("1|1", Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')"))
 
-        WaitUntil(Function() LogText("Log").Contains("Recording stopped for Device Name : DVR1"), 40)
+        ' Each session's log line comes before its DeviceConfig update.
+        WaitUntil(Function() LogText("Log").Contains("Recording stopped for Device Name : DVR1") AndAlso Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')") = "0|0", 40)
         Assert.Contains("Recording stopped for Device Name : Camera1", LogText("Log"))
         Assert.Equal("0|0", Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')"))
         Dim length As Long = New FileInfo(evf).Length
