@@ -135,8 +135,10 @@ Public Class RecorderTests
         File.WriteAllBytes(old, New Byte(1500000) {})
         File.SetLastWriteTime(old, Date.Now.AddDays(-2))
         StartRecorder(Arg(0, 0, "23:59", "Cam", "EAN900"))
-        Assert.True(WaitFor(Function() Not File.Exists(old), 60), "oldest recording not deleted")
-        Assert.Contains(old, File.ReadAllText(Path.Combine(install, "DeleteFilesLogRecord.txt")))
+        ' A file is logged just after it is deleted.
+        Dim deleteLog As String = Path.Combine(install, "DeleteFilesLogRecord.txt")
+        Assert.True(WaitFor(Function() File.Exists(deleteLog) AndAlso File.ReadAllText(deleteLog).Contains(old), 60), "oldest recording not deleted")
+        Assert.False(File.Exists(old))
         Dim folder As String = Path.Combine(store1, "Dordalia", "Cam", "Schedule")
         Assert.True(WaitFor(Function() Recordings(folder).Count() >= 2, 20), "not recording again")
     End Sub

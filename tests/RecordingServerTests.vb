@@ -385,10 +385,12 @@ Public Class RecordingServerTests
         Next
         Schedule(2, Today, "00:00", "23:59", 0)
         StartServer()
-        WaitUntil(Function() Not File.Exists(Path.Combine(old, "3.evf")), 60)
+        ' A file is logged just after it is deleted.
+        Dim deleteLog As String = Path.Combine(install, "DeleteFilesLogScheduler.txt")
+        WaitUntil(Function() File.Exists(deleteLog) AndAlso File.ReadAllText(deleteLog).Contains(Path.Combine(old, "3.evf")), 60)
+        Assert.Contains(Path.Combine(old, "3.evf"), File.ReadAllText(deleteLog))
         Assert.False(File.Exists(Path.Combine(old, "3.evf")))
         Assert.True(File.Exists(Path.Combine(old, "2.evf")))
-        Assert.Contains(Path.Combine(old, "3.evf"), File.ReadAllText(Path.Combine(install, "DeleteFilesLogScheduler.txt")))
     End Sub
 
     ' Job 8: at midnight the next day's schedules are loaded.
