@@ -290,7 +290,8 @@ Public Class ArchiveSchedulerTests
                     Return Nothing
                 End Function)
 
-        ArchiveSchedulerFixture.WaitFor(Function() fx.Query("Select * From ArchiveLog Where DeviceName='ArchRetry' And Completed=True").Rows.Count = 1, 60)
+        ' The row is updated before the task moves to the completed list.
+        ArchiveSchedulerFixture.WaitFor(Function() fx.Query("Select * From ArchiveLog Where DeviceName='ArchRetry' And Completed=True").Rows.Count = 1 AndAlso fx.Rows("lvuCompleted").Any(Function(r) r.StartsWith("ArchRetry|")), 60)
         Assert.DoesNotContain(fx.Rows("lvuFailure"), Function(r) r.StartsWith("ArchRetry|"))
         Assert.Contains(fx.Rows("lvuCompleted"), Function(r) r.StartsWith("ArchRetry|"))
     End Sub
