@@ -57,6 +57,10 @@ Public Class ArchiveSchedulerFixture
 
         StartUp.GetField("ParaAplPath").SetValue(Nothing, Path.Combine(Dir, "Config") & "/")
         StartUp.GetField("connectionObj").SetValue(Nothing, Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbConnection"), "Provider=Microsoft.Jet.OLEDB.4.0.;Data Source=" & Path.Combine(Dir, "Config", "Para.apl")))
+        ' Mono posts every Windows Forms async completion (a PictureBox's load, ...) to the thread that
+        ' first made a WindowsFormsSynchronizationContext: that is to be this one, not 001's UI thread,
+        ' which ends with the fixture.
+        Dim context As New WindowsFormsSynchronizationContext()
         Dim ui As New Thread(Sub() StartUp.GetMethod("main").Invoke(Nothing, Nothing))
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
