@@ -268,13 +268,19 @@ Public Class RecordingServerTests
         Dim viewer As New RecordingServer.ViewLog
         Dim text As RichTextBox = Member(Of RichTextBox)(viewer, "txtLogs")
         Dim today As String = Path.Combine(logDir, "RecordingServerLog_" & Format(Now, "yyyyMMdd") & ".log")
-        Dim todayLoads As Integer = 0
+        Dim todayLoads, dateChanges As Integer
         AddHandler text.TextChanged, Sub() If text.Text = File.ReadAllText(today) Then todayLoads += 1
+        AddHandler Member(Of DateTimePicker)(viewer, "DTP1").ValueChanged, Sub() dateChanges += 1
+        Dim shown As Boolean = False
+        AddHandler viewer.Shown, Sub() shown = True
         Try
+            ' Mono raises Load before its Invoke knows the form's thread, unless the handle was made
+            ' before: then Load's thread loads on the form's thread, not at once on its own.
+            Dim handle As IntPtr = viewer.Handle
             viewer.Show()
-            ' Today's log is loaded twice, by Load's thread and by Shown setting the picker to today:
-            ' the other date is chosen only after both.
-            Pump(Function() todayLoads >= 2)
+            ' Today's log is loaded by Load's thread and again for each date change (Shown sets the
+            ' picker to today): the other date is chosen only after all of them.
+            Pump(Function() shown AndAlso todayLoads >= 1 + dateChanges)
             Assert.Contains("Recording server manually stopped.", text.Text)
 
             Member(Of DateTimePicker)(viewer, "DTP1").Value = #1/2/2001#
