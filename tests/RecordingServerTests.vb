@@ -185,7 +185,7 @@ Public Class RecordingServerTests
     ' end, one .evf with its frame-rate file each, under the enabled storage path.
     <Fact>
     Public Sub ScheduleRecordsLightWeightOcxDevicesUntilItsEnd()
-        Dim fakeNow As Date = Today.AddHours(10).AddSeconds(45)
+        Dim fakeNow As Date = Today.AddHours(10).AddSeconds(35)
         Schedule(2, fakeNow, "10:00", "10:01", 0)
         Schedule(1, fakeNow, "10:00", "10:01", 1)
         StartServer(fakeNow)
