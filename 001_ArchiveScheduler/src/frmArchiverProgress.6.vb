@@ -132,11 +132,7 @@ Partial Public Class frmArchiverProgress
 
     Private Sub QueueToolStripMenuItemRemoveFromQueue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QueueToolStripMenuItemRemoveFromQueue.Click
         Try
-            If lvuQueued.SelectedItems.Count = 0 Then Exit Sub
-            DeleteFromArchiveLog(lvuQueued.SelectedItems(0).Tag)
-            lvuQueued.SelectedItems(0).Remove()
-            Dim cntQueued As Integer = lvuQueued.Items.Count
-            sstTask.TabPages(0).Text = CheckCollection("Queued Task") & If(cntQueued <> 0, " (" & cntQueued & ")", "")
+            RemoveSelectedTask(lvuQueued, 0, "Queued Task")
         Catch ex As Exception
             If isShowErrors = True Then MsgBox(ex.Message & " RemoveFromQueue")
         End Try
@@ -144,17 +140,35 @@ Partial Public Class frmArchiverProgress
 
     Private Sub ClearQueueListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearQueueListToolStripMenuItem.Click
         Try
-            If lvuQueued.Items.Count = 0 Then Exit Sub
-            If MsgBox(CheckCollection("Are you sure you want to clear the queue?"), MsgBoxStyle.ApplicationModal + MsgBoxStyle.YesNo + MsgBoxStyle.Question, CheckCollection("Archive Scheduler")) = MsgBoxResult.Yes Then
-                For Each itm As ListViewItem In lvuQueued.Items
-                    DeleteFromArchiveLog(itm.Tag)
-                Next
-                lvuQueued.Items.Clear()
-                sstTask.TabPages(0).Text = CheckCollection("Queued Task")
-            End If
+            ClearTaskList(lvuQueued, 0, "Queued Task", "Are you sure you want to clear the queue?")
         Catch ex As Exception
             If isShowErrors = True Then MsgBox(ex.Message & " ClearQueueList")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Takes the selected task of a list out of ArchiveLog and the list, and counts the rest on its tab.
+    ''' </summary>
+    Private Sub RemoveSelectedTask(ByVal lvu As ListView, ByVal tabIndex As Integer, ByVal tabCaption As String)
+        If lvu.SelectedItems.Count = 0 Then Exit Sub
+        DeleteFromArchiveLog(lvu.SelectedItems(0).Tag)
+        lvu.SelectedItems(0).Remove()
+        Dim cnt As Integer = lvu.Items.Count
+        sstTask.TabPages(tabIndex).Text = CheckCollection(tabCaption) & If(cnt <> 0, " (" & cnt & ")", "")
+    End Sub
+
+    ''' <summary>
+    ''' Once the user confirms, takes every task of a list out of ArchiveLog and the list.
+    ''' </summary>
+    Private Sub ClearTaskList(ByVal lvu As ListView, ByVal tabIndex As Integer, ByVal tabCaption As String, ByVal question As String)
+        If lvu.Items.Count = 0 Then Exit Sub
+        If MsgBox(CheckCollection(question), MsgBoxStyle.ApplicationModal + MsgBoxStyle.YesNo + MsgBoxStyle.Question, CheckCollection("Archive Scheduler")) = MsgBoxResult.Yes Then
+            For Each itm As ListViewItem In lvu.Items
+                DeleteFromArchiveLog(itm.Tag)
+            Next
+            lvu.Items.Clear()
+            sstTask.TabPages(tabIndex).Text = CheckCollection(tabCaption)
+        End If
     End Sub
 
     Private Sub ToolStripMenuItemStartArchiving_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemStartArchiving.Click
@@ -195,11 +209,7 @@ Partial Public Class frmArchiverProgress
 
     Private Sub RemoveSelectedFromToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveSelectedFromToolStripMenuItem.Click
         Try
-            If lvuFailure.SelectedItems.Count = 0 Then Exit Sub
-            DeleteFromArchiveLog(lvuFailure.SelectedItems(0).Tag)
-            lvuFailure.SelectedItems(0).Remove()
-            Dim cntFailed As Integer = lvuFailure.Items.Count
-            sstTask.TabPages(1).Text = CheckCollection("Failed Task") & If(cntFailed <> 0, " (" & cntFailed & ")", "")
+            RemoveSelectedTask(lvuFailure, 1, "Failed Task")
         Catch ex As Exception
             If isShowErrors = True Then MsgBox(ex.Message & " RemoveSelectedFailed")
         End Try
@@ -207,14 +217,7 @@ Partial Public Class frmArchiverProgress
 
     Private Sub ClearFailedTaskListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearFailedTaskListToolStripMenuItem.Click
         Try
-            If lvuFailure.Items.Count = 0 Then Exit Sub
-            If MsgBox(CheckCollection("Are you sure you want to clear the failed tasks?"), MsgBoxStyle.ApplicationModal + MsgBoxStyle.YesNo + MsgBoxStyle.Question, CheckCollection("Archive Scheduler")) = MsgBoxResult.Yes Then
-                For Each itm As ListViewItem In lvuFailure.Items
-                    DeleteFromArchiveLog(itm.Tag)
-                Next
-                lvuFailure.Items.Clear()
-                sstTask.TabPages(1).Text = CheckCollection("Failed Task")
-            End If
+            ClearTaskList(lvuFailure, 1, "Failed Task", "Are you sure you want to clear the failed tasks?")
         Catch ex As Exception
             If isShowErrors = True Then MsgBox(ex.Message & " ClearFailedTaskList")
         End Try
