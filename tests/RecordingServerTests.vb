@@ -191,18 +191,19 @@ Public Class RecordingServerTests
         StartServer(fakeNow)
         Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
         Dim dvr As String = Path.Combine(Store("Storage"), "Record", "Recordings", "DVR1", "Schedule", "CH_2", "Recordings")
+        Dim activeRecording As Func(Of String) = Function() Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')")
         WaitUntil(Function() Recordings(camera).Length > 0 AndAlso Recordings(dvr).Length > 0, 20)
         Dim evf As String = Recordings(camera).Single()
         WaitUntil(Function() New FileInfo(evf).Length > 2000, 10)
         Assert.True(New FileInfo(evf).Length > 2000)
         Assert.Matches("^[0-9]+$", File.ReadAllText(evf.Substring(0, evf.Length - 4)))
         Assert.Single(Recordings(dvr))
-        Assert.Equal("1|1", Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')"))
+        Assert.Equal("1|1", activeRecording())
 
         ' Each session's log line comes before its DeviceConfig update.
-        WaitUntil(Function() LogText("Log").Contains("Recording stopped for Device Name : DVR1") AndAlso Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')") = "0|0", 40)
+        WaitUntil(Function() LogText("Log").Contains("Recording stopped for Device Name : DVR1") AndAlso activeRecording() = "0|0", 40)
         Assert.Contains("Recording stopped for Device Name : Camera1", LogText("Log"))
-        Assert.Equal("0|0", Sql("select group_concat(ActiveRecording, '|') from DeviceConfig where DeviceName in ('Camera1','DVR1')"))
+        Assert.Equal("0|0", activeRecording())
         Dim length As Long = New FileInfo(evf).Length
         Thread.Sleep(1500)
         Assert.Equal(length, New FileInfo(evf).Length)
