@@ -302,6 +302,7 @@ Public Class NotifyIcon
                     End If
                     StartUpMain.LogFileName = Application.StartupPath & "\Log\RecordingServer\RecordingServerLog_" & Format(Today.Date, "yyyyMMdd") & ".log"
                     StartUpMain.UpdateInLogFile("Recording server stopped by Watch dog")
+                    Me.Invoke(New MethodInvoker(AddressOf Me.NotifyIcon1.Dispose))
                     End
                 Catch ex As Exception
 
