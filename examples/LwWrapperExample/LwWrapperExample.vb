@@ -5,7 +5,7 @@ Imports System.Net
 ' a stream through the tile's Communication (GetDataForLiveStream); on CID_Received it draws the
 ' channel's frames (from the device stand-in server) into the window it was given, or into the
 ' full-screen window of the FullScreen event. DeviceUnrecheable shows the tile's overlay and the
-' client asks again a few seconds later. Close_Stream removes the tile.
+' client asks again a few seconds later. Close_Stream removes the tile and its Snapshot.
 Public Class LwWrapperExample
     Inherits Form
 
@@ -113,6 +113,7 @@ Public Class LwWrapperExample
         FrameTimer.Stop()
         Controls.Remove(Tile)
         Tile.StopOCX()
+        SnapshotMenu.Enabled = False
         Text = "lwWrapper - stream closed"
     End Sub
 

@@ -25,6 +25,9 @@ Public Class VideoExportExample
         dialog.ShowDialog(Me)
         result.Text = "g_processDialogResult = " & g_processDialogResult.ToString()
         Console.WriteLine(result.Text)
+        ' The dialog's Close closes this form too, from inside ShowDialog; Mono then posts the quit
+        ' to the destroyed window, so the example ends here, as the client program does.
+        If IsDisposed Then End
     End Sub
 
     Public Shared Sub Main(ByVal args() As String)

@@ -2,9 +2,10 @@
 // HTTP (PSIA cameras and encoders, NEVIO cgiStream, Dynacolor and Afreey cameras, DVRs with
 // Disk.xml/Archive.cgi/Live.cgi, the NVR of 014) and for the stream the device controls show.
 // One small HTTP server on 127.0.0.1 answers every URL the code requests, in the shape the code
-// parses, from its own small state. Every URL asks for Basic credentials (admin/1234); wrong ones
-// get 401. GET /Control/Offline makes it stop answering (each connection is reset at once, as an
-// unreachable device), GET /Control/Online starts it again; the console takes offline/online too.
+// parses, from its own small state, and the device's web page at /. Every URL asks for Basic
+// credentials (admin/1234); wrong ones get 401. GET /Control/Offline makes it stop answering (each
+// connection is reset at once, as an unreachable device), GET /Control/Online starts it again; the
+// console takes offline/online too.
 //   mono bin/DeviceServer.exe [port]      (default 8090)
 using System;
 using System.Collections.Generic;
@@ -167,6 +168,7 @@ class DeviceServer
             {
                 string text = Answer(path, query, body);
                 if (text == null) { status = 404; text = "<html><body>404 Not Found</body></html>"; type = "text/html"; }
+                else if (text.StartsWith("<html>")) type = "text/html";
                 else if (!text.StartsWith("<")) type = "text/plain";
                 answer = Encoding.ASCII.GetBytes(text);
             }
@@ -197,6 +199,10 @@ class DeviceServer
     {
         switch (path)
         {
+            case "/":
+                // The device's own web page, as a browser opens it.
+                return "<html><head><title>DeviceServer</title></head><body><h1>DeviceServer</h1><p>Model IPCAM, serial number DS" + port
+                    + ", " + Channels / 2 + " cameras, device time " + DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + "</p></body></html>";
             case "/PSIA/System/deviceInfo":
                 return "<DeviceInfo version=\"1.0\"><deviceName>DeviceServer</deviceName><deviceID>" + port + "</deviceID><model>IPCAM</model>"
                     + "<serialNumber>DS" + port + "</serialNumber><firmwareVersion>1.0</firmwareVersion></DeviceInfo>";

@@ -1,6 +1,7 @@
 // Stands in for the LVActiveX NVR live-view control as NVRWrapper (014) drives it through
 // AxLVActiveXLib.AxLVActiveX: CreateComplete once created, OnEvent 0/1 (connected / connect failed)
-// after OnConnect, OnEvent 3/4 (camera connected / stopped) after ConnectToCamera, the NVR's camera
+// after OnConnect, OnEvent 3/4 (camera connected / stopped) after ConnectToCamera, OnEvent 2
+// (disconnected) once when the NVR stops answering during live view, the NVR's camera
 // count and names, and Snapshot writing the camera's JPEG frame at the path given. The NVR is the
 // device server at IPAddress:Port (its cameras: the video inputs of /PSIA/Streaming/channels).
 // After ConnectToCamera it shows the camera's live frames on the host's window (a frame about every
@@ -20,7 +21,7 @@ namespace DeviceStandIns
     [DeviceClsid("035d80f0-ec24-43b5-9e00-a0d4fb7daca0")]
     internal sealed class LVActiveXDevice : Device, AxHost.IShowsOnWindow
     {
-        private const int OnConnectSuccess = 0, OnConnectFailed = 1, OnCameraConnected = 3, OnCameraStopped = 4;
+        private const int OnConnectSuccess = 0, OnConnectFailed = 1, OnDisconnect = 2, OnCameraConnected = 3, OnCameraStopped = 4;
 
         private readonly List<string> cameras = new List<string>();
         private int camera;
@@ -107,9 +108,12 @@ namespace DeviceStandIns
         private void LiveView()
         {
             Thread self = Thread.CurrentThread;
+            bool answering = false;
             while (live == self)
             {
                 byte[] frame = FetchFrame(IPAddress, Port, camera + 1, UserName, Password);
+                if (answering && frame == null) Raise("OnEvent", OnDisconnect, 0);
+                answering = frame != null;
                 Show(frame == null ? null : Image.FromStream(new MemoryStream(frame)), self);
                 Thread.Sleep(500);
             }
