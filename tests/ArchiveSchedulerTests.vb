@@ -32,7 +32,7 @@ Public Class ArchiveSchedulerFixture
         cn = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbConnection"), "Provider=Microsoft.Jet.OLEDB.4.0.;Data Source=" & Path.Combine(Dir, "Config", "Para.apl"))
         Exec("Delete From ArchiveSchedule")
         Exec("Delete From ArchiveLog")
-        Exec("Update StoragePath Set Path='" & Path.Combine(Dir, "Storage") & "'")
+        Exec("Update StoragePath Set Path=?", Path.Combine(Dir, "Storage"))
 
         For i As Integer = 0 To 9
             listener.Prefixes.Add("http://127.0.0.1:" & (BasePort + i) & "/")
@@ -127,8 +127,11 @@ Public Class ArchiveSchedulerFixture
                     End Function)
     End Function
 
-    Public Sub Exec(ByVal sql As String)
+    Public Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
         Dim cmd As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbCommand"), sql, cn)
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
         cn.Open()
         Try
             cmd.ExecuteNonQuery()
@@ -151,8 +154,8 @@ Public Class ArchiveSchedulerFixture
         Dim id As Integer = Interlocked.Increment(nextDevice)
         Dim port As Integer = BasePort + id - 100
         If mode = "unreachable" Then port = 1 Else Modes(port) = mode
-        Exec("Insert Into DeviceConfig (DeviceID, DeviceName, DeviceModel, DeviceType, IP, Port, UserName, Passcode, AllowArchive) Values (" & id & ", '" & name & "', 'ELR4D', 'DVR', '127.0.0.1', " & port & ", 'admin', '1234', True)")
-        Exec("Insert Into ArchiveSchedule (DeviceID, Days, StartTime, EndTime, Channel, MaskValue, VideoType, ScheduleEnabled) Values (" & id & ", '" & Today.ToString("ddd", New CultureInfo("en-US")) & "', '00:00', '00:05', '1', '1,2|3', 'Main Stream', True)")
+        Exec("Insert Into DeviceConfig (DeviceID, DeviceName, DeviceModel, DeviceType, IP, Port, UserName, Passcode, AllowArchive) Values (?, ?, 'ELR4D', 'DVR', '127.0.0.1', ?, 'admin', '1234', True)", id, name, port)
+        Exec("Insert Into ArchiveSchedule (DeviceID, Days, StartTime, EndTime, Channel, MaskValue, VideoType, ScheduleEnabled) Values (?, ?, '00:00', '00:05', '1', '1,2|3', 'Main Stream', True)", id, Today.ToString("ddd", New CultureInfo("en-US")))
         If load Then LoadSchedules()
         Return port
     End Function

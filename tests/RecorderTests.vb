@@ -51,20 +51,8 @@ Public Class RecorderTests
         recorder = Process.Start(New ProcessStartInfo("mono", """" & exe & """" & If(argument Is Nothing, "", " """ & argument & """")) With {.UseShellExecute = False})
     End Sub
 
-    Private Function Sql(ByVal command As String, ByVal ParamArray values() As Object) As Object
-        Dim sqlite As Reflection.Assembly = Reflection.Assembly.Load("Mono.Data.Sqlite, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756")
-        Dim cn As Object = Activator.CreateInstance(sqlite.GetType("Mono.Data.Sqlite.SqliteConnection"), "Data Source=" & Path.Combine(install, "Config", "Para.apl"))
-        cn.Open()
-        Try
-            Dim cmd As Object = cn.CreateCommand()
-            cmd.CommandText = command
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Return cmd.ExecuteScalar()
-        Finally
-            cn.Close()
-        End Try
+    Private Function Sql(ByVal command As String, ByVal ParamArray values() As Object) As String
+        Return ParaDatabase.Sql(install, command, values)
     End Function
 
     Private Shared Function Recordings(ByVal folder As String) As String()

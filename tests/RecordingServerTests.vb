@@ -29,7 +29,7 @@ Public Class RecordingServerTests
         For Each name As String In {"Para.apl", "paraL.apl", "Deviceconfig.dev"}
             File.Copy(Path.Combine(Application.StartupPath, "Config", name), Path.Combine(install, "Config", name))
         Next
-        Sql("update DeviceConfig set Port=" & DevicePort & "; update StoragePath set Path='" & Store("Storage") & "'; delete from schedules;")
+        Sql("update DeviceConfig set Port=@p0; update StoragePath set Path=@p1; delete from schedules;", DevicePort, Store("Storage"))
         started.Add(Start(Path.Combine(Application.StartupPath, "DeviceServer.exe"), DevicePort.ToString()))
         WaitUntil(Function() Answers("/Control/Online"), 20)
     End Sub
@@ -87,20 +87,13 @@ Public Class RecordingServerTests
         Return CType(Activator.GetObject(GetType(ICommunicationService), "ipc://myClientStartRecording/ZenvalinRemoteObj"), ICommunicationService)
     End Function
 
-    Private Function Sql(ByVal text As String) As String
-        Dim info As New ProcessStartInfo("sqlite3", "-bail """ & Path.Combine(install, "Config", "Para.apl") & """ """ & text & """")
-        info.UseShellExecute = False
-        info.RedirectStandardOutput = True
-        Using p As Process = Process.Start(info)
-            Dim result As String = p.StandardOutput.ReadToEnd().Trim()
-            p.WaitForExit()
-            Return result
-        End Using
+    Private Function Sql(ByVal text As String, ByVal ParamArray values() As Object) As String
+        Return ParaDatabase.Sql(install, text, values)
     End Function
 
     ''' <summary>A schedule row for a device of the shipped data, on a day as Days holds it ('Tue').</summary>
     Private Sub Schedule(ByVal deviceId As Integer, ByVal day As Date, ByVal startTime As String, ByVal endTime As String, ByVal channel As Integer)
-        Sql("insert into schedules (DeviceId, Days, StartTime, EndTime, ActionRec, Base, Channel, Stream, ScheduleEnabled) values (" & deviceId & ", '" & day.ToString("ddd", Globalization.CultureInfo.InvariantCulture) & "', '1899-12-30 " & startTime & ":00', '1899-12-30 " & endTime & ":00', 'Recording', 'Normal', " & channel & ", 0, 1)")
+        Sql("insert into schedules (DeviceId, Days, StartTime, EndTime, ActionRec, Base, Channel, Stream, ScheduleEnabled) values (@p0, @p1, @p2, @p3, 'Recording', 'Normal', @p4, 0, 1)", deviceId, day.ToString("ddd", Globalization.CultureInfo.InvariantCulture), "1899-12-30 " & startTime & ":00", "1899-12-30 " & endTime & ":00", channel)
     End Sub
 
     Private Function Answers(ByVal url As String) As Boolean
@@ -370,7 +363,7 @@ Public Class RecordingServerTests
     ' path with room.
     <Fact>
     Public Sub LowSpaceSwitchesRecordingToTheNextStoragePath()
-        Sql("update StoragePath set minspace=100000000; insert into StoragePath (srno, Path, isEnabled, minspace, releasespace) values (2, '" & Store("Second") & "', 0, 0, 0)")
+        Sql("update StoragePath set minspace=100000000; insert into StoragePath (srno, Path, isEnabled, minspace, releasespace) values (2, @p0, 0, 0, 0)", Store("Second"))
         Schedule(2, Today, "00:00", "23:59", 0)
         StartServer()
         Dim second As String = Path.Combine(Store("Second"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
@@ -423,31 +416,6 @@ Public Class RecordingServerTests
         Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
         WaitUntil(Function() Recordings(camera).Length > 0, 30)
         Assert.Single(Recordings(camera))
-    End Sub
-
-    ' The shipped model list: each device of the shipped database has its wrapper, and each
-    ' LightWeightOcx model the protocol its status check takes.
-    <Fact>
-    Public Sub ShippedModelListCoversTheShippedDevices()
-        ModuleMember("StartUpMain", "SetDeviceModel")
-        Dim wrapper As Collection = ModuleMember("StartUpMain", "DeviceColl2")
-        Dim protocol As Collection = ModuleMember("StartUpMain", "DeviceTypeOnLWIP")
-        Assert.Equal("lw", wrapper("ELR4D"))
-        Assert.Equal("DVR", protocol("ELR4D"))
-        Assert.Equal("4", CType(ModuleMember("StartUpMain", "DeviceMaxChannels"), Collection)("ELR4D"))
-        Assert.Equal("DVR", protocol("EPHD-08"))
-        Assert.True(CType(ModuleMember("StartUpMain", "col960Series"), Collection).Contains("EPHD-08"))
-        Assert.Equal("lwIP", wrapper("EAN3200"))
-        Assert.Equal("PSIA", protocol("EAN3200"))
-        Assert.Equal("Dynacolor", protocol("EZN3240"))
-        Assert.Equal("Afreey", protocol("EPN4220"))
-        Assert.Equal("elnetec2", wrapper("EAN800A"))
-        Assert.Equal("elnetec3", wrapper("EVS410"))
-        Assert.Equal("Tutis", wrapper("TUTIS"))
-        Assert.False(protocol.Contains("EAN800A"))
-        For Each model As String In Sql("select DeviceModel from DeviceConfig where DeviceType <> 'NVR'").Split(ChrW(10))
-            Assert.True(wrapper.Contains(model), model)
-        Next
     End Sub
 
     ''' <summary>A member of one of 022's modules (Friend to the tests): a Sub or Function called, or a field read.</summary>

@@ -152,8 +152,9 @@ Public Class frmWatchDog
     End Sub
 
     ''' <summary>
-    ''' This is the handler for diskSpaceChecker.LowDiskSpace. Everfocus files are handled before
-    ''' Record files. StorageData then re-reads the enabled path and attaches a fresh checker to it.
+    ''' This is the handler for diskSpaceChecker.LowDiskSpace. The recordings under \Dordalia (the
+    ''' folder Recorder writes) are handled before those under \Record. StorageData then re-reads the
+    ''' enabled path and attaches a fresh checker to it.
     ''' </summary>
     Public Sub OnLowDiskSpace(ByVal RecordPath As String)
         ChkRecordingSpaceFromEverfocusFolder(RecordPath)
