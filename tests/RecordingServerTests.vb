@@ -418,12 +418,10 @@ Public Class RecordingServerTests
         Assert.Single(Recordings(camera))
     End Sub
 
-    ''' <summary>A member of one of 022's modules (Friend to the tests): a Sub or Function called, or a field read.</summary>
+    ''' <summary>A Function of one of 022's modules (Friend to the tests), called.</summary>
     Private Shared Function ModuleMember(ByVal moduleName As String, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Dim t As Type = GetType(RecordingServer.FrameRate).Assembly.GetType("RecordingServer." & moduleName)
-        Dim method As Reflection.MethodInfo = t.GetMethod(name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing)
-        If method IsNot Nothing Then Return method.Invoke(Nothing, args)
-        Return t.GetField(name).GetValue(Nothing)
+        Return t.GetMethod(name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(Nothing, args)
     End Function
 
     ' The frame rate written beside each recording: frames counted per second of the device's

@@ -1,11 +1,11 @@
 ' Stand-in for System.Diagnostics.Process (Windows process names and responsiveness), linked into
 ' ArchiveScheduler (001), BackupUtility (010), PVWatchDog (013) and RecordingServer (022): a type in
 ' a project's own source wins over the one in System.dll. Under Mono every other Mono program is
-' seen as "mono-sgen" and Responding is False for every process. Each member those projects call goes on to Mono's
-' Process (reached through its type in the System assembly, late bound); a Mono program is named
-' after the .exe it runs (/proc/<pid>/cmdline), and Responding is read from the process state
-' (/proc/<pid>/stat: stopped, traced, zombie or dead is not responding). A program is started by
-' its path with "/" for the code's "\", so that Mono finds its assemblies beside it.
+' seen as "mono-sgen" and Responding is False for every process. Each member those projects call
+' goes on to Mono's Process (reached through its type in the System assembly, late bound); a Mono
+' program is named after the .exe it runs (/proc/<pid>/cmdline), and Responding is read from the
+' process state (/proc/<pid>/stat: stopped, traced, zombie or dead is not responding). A program is
+' started by its path with "/" for the code's "\", so that Mono finds its assemblies beside it.
 Option Strict Off
 
 Imports System.IO
