@@ -127,11 +127,16 @@ Public Class ArchiveSchedulerFixture
                     End Function)
     End Function
 
-    Public Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
+    Private Function Command(ByVal sql As String, ByVal values() As Object) As Object
         Dim cmd As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbCommand"), sql, cn)
         For Each v As Object In values
             cmd.Parameters.AddWithValue("?", v)
         Next
+        Return cmd
+    End Function
+
+    Public Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
+        Dim cmd As Object = Command(sql, values)
         cn.Open()
         Try
             cmd.ExecuteNonQuery()
@@ -140,9 +145,9 @@ Public Class ArchiveSchedulerFixture
         End Try
     End Sub
 
-    Public Function Query(ByVal sql As String) As DataTable
+    Public Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
         Dim dt As New DataTable
-        Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbDataAdapter"), sql, cn).Fill(dt)
+        Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbDataAdapter"), Command(sql, values)).Fill(dt)
         Return dt
     End Function
 
@@ -168,7 +173,7 @@ Public Class ArchiveSchedulerFixture
     Public Function Outcome(ByVal name As String) As DataRow
         Dim rw As DataRow = Nothing
         WaitFor(Function()
-                    Dim dt As DataTable = Query("Select * From ArchiveLog Where DeviceName='" & name & "' And (Completed=True Or FailedTask=True)")
+                    Dim dt As DataTable = Query("Select * From ArchiveLog Where DeviceName=? And (Completed=True Or FailedTask=True)", name)
                     If dt.Rows.Count = 0 Then Return False
                     rw = dt.Rows(0)
                     Return True
@@ -320,8 +325,8 @@ Public Class ArchiveSchedulerTests
 
             ClickOnQueued(second, "_QueueToolStripMenuItemRemoveFromQueue")
             Assert.Equal({first}, fx.Rows("lvuQueued").Select(Function(r) r.Split("|"c)(0)).ToArray())
-            Assert.Equal(0, fx.Query("Select * From ArchiveLog Where DeviceName='" & second & "'").Rows.Count)
-            Assert.Equal(1, fx.Query("Select * From ArchiveLog Where DeviceName='" & first & "' And Remark='Queued'").Rows.Count)
+            Assert.Equal(0, fx.Query("Select * From ArchiveLog Where DeviceName=?", second).Rows.Count)
+            Assert.Equal(1, fx.Query("Select * From ArchiveLog Where DeviceName=? And Remark='Queued'", first).Rows.Count)
         Finally
             SetStartUpField("ifInProgress", False)
         End Try
