@@ -98,7 +98,7 @@ Public Class Communication
     Private Sub GetCid(ByVal rw As DataRow)
         Try
             Randomize()
-            Dim rand As New Random()
+            Dim rand As New Random(Guid.NewGuid().GetHashCode())
             Dim allowableChars() As Char = New Char(61) {}
             allowableChars(0) = "a"
             allowableChars(1) = "b"
@@ -165,7 +165,7 @@ Public Class Communication
             Dim chars As Char() = New Char(31) {}
             Dim intCounter As Integer
             For intCounter = 0 To chars.Length - 1
-                chars(intCounter) = allowableChars(Math.Round(rand.[Next](allowableChars.Length - 1)))
+                chars(intCounter) = allowableChars(Math.Round(rand.[Next](allowableChars.Length)))
             Next
             Dim cid As New [String](chars)
 
@@ -219,7 +219,7 @@ Public Class Communication
                     sTimeZone = ""
                     Dim credential As New NetworkCredential(Str(2), Str(3))
                     Dim txtEncoding As New ASCIIEncoding()
-                    requestPost1 = WebRequest.Create("http://" & Str(2) & ":" & Str(3) & "@" & Str(0) & ":" & Str(1) & "/cgi-bin/DateTime.xml?x=" & Replace(Rnd(), ".", ""))
+                    requestPost1 = WebRequest.Create("http://" & Uri.EscapeDataString(Str(2)) & ":" & Uri.EscapeDataString(Str(3)) & "@" & Str(0) & ":" & Str(1) & "/cgi-bin/DateTime.xml?x=" & Replace(Rnd(), ".", ""))
 
                     With requestPost1
 
@@ -251,12 +251,12 @@ Public Class Communication
 
             Dim GetMaxSizeURL As String
             If General.col960Series.Contains(CStr(rw("DeviceModel"))) Then
-                GetMaxSizeURL = "http://" & rw("UserName") & ":" & rw("Passcode") & "@" & rw("IP") & ":" & rw("Port") & "/cgi-bin/Archive.cgi?"
+                GetMaxSizeURL = "http://" & Uri.EscapeDataString(CStr(rw("UserName"))) & ":" & Uri.EscapeDataString(CStr(rw("Passcode"))) & "@" & rw("IP") & ":" & rw("Port") & "/cgi-bin/Archive.cgi?"
                 Randomize()
                 GetMaxSizeURL = GetMaxSizeURL + ("x=" & Replace(Rnd(), ".", ""))
                 GetMaxSizeURL = GetMaxSizeURL + "&cmd=query"
             Else
-                GetMaxSizeURL = "http://" & rw("UserName") & ":" & rw("Passcode") & "@" & rw("IP") & ":" & rw("Port") & "/Archive.cgi?"
+                GetMaxSizeURL = "http://" & Uri.EscapeDataString(CStr(rw("UserName"))) & ":" & Uri.EscapeDataString(CStr(rw("Passcode"))) & "@" & rw("IP") & ":" & rw("Port") & "/Archive.cgi?"
                 Randomize()
                 GetMaxSizeURL = GetMaxSizeURL & "x=" & Replace(Rnd(), ".", "")
                 GetMaxSizeURL = GetMaxSizeURL + "&cmd=query"
