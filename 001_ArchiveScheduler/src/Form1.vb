@@ -72,10 +72,11 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If WindowState = FormWindowState.Normal Then
-            AxLightWeightOcx1.Dispose()
             e.Cancel = True
             Me.Hide()
             WindowState = FormWindowState.Minimized
+        Else
+            AxLightWeightOcx1.Dispose()
         End If
     End Sub
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -132,7 +133,7 @@ Public Class Form1
                     Dim frm As frmStartArchiveProcess = CType(Application.OpenForms("frmStartArchiveProcess"), frmStartArchiveProcess)
                     ' A nonzero handle means an archive stream is still open on the control. It is
                     ' closed before the control is disposed.
-                    If frm.ArchiveHandle <> 0 Then
+                    If frm IsNot Nothing AndAlso frm.ArchiveHandle <> 0 Then
                         AxLightWeightOcx1.CloseArchiveStream(frm.ArchiveHandle)
                     End If
                     AxLightWeightOcx1.Dispose()
