@@ -91,6 +91,7 @@ Partial Public Class frmArchiverProgress
 
 
         Dim connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0.;Data Source=" & ParaAplPath & "Para.apl;Jet OLEDB:Database Password=<database-password>")
+        Try
         If connection.State <> ConnectionState.Open Then connection.Open()
         Dim icomm As OleDbCommand
         Dim rw As DataRow
@@ -102,11 +103,10 @@ Partial Public Class frmArchiverProgress
         Dim str As String
 
 
-        ' An empty ArchiveLog leaves both lists and the tab titles as they were, so rows already
-        ' shown are not cleared.
+        ' Both lists are cleared and the tab titles reset even when ArchiveLog is empty.
+        lvuFailure.Items.Clear()
+        lvuQueued.Items.Clear()
         If tab.Rows.Count <> 0 Then
-            lvuFailure.Items.Clear()
-            lvuQueued.Items.Clear()
 
             For Each rw In tab.Rows
                 Application.DoEvents()
@@ -124,8 +124,8 @@ Partial Public Class frmArchiverProgress
 
                     mystr = lvuFailure.Items.Count
 
-                    ' With three failed rows this gives "Failed Task (3)". The title changes only
-                    ' when a row is added.
+                    ' With three failed rows this gives "Failed Task (3)". The titles are set again
+                    ' after the loop, so a count of zero is shown too.
                     sstTask.TabPages(1).Text = CheckCollection("Failed Task") & If(mystr = 0, "", " (" & mystr & ")")
                 ElseIf rw("FailedTask") = False And rw("Completed") = False Then
                     lvuQueued.Items.Add(rw("DeviceName"))
@@ -140,10 +140,14 @@ Partial Public Class frmArchiverProgress
                 End If
             Next
         End If
+        sstTask.TabPages(0).Text = CheckCollection("Queued Task") & If(lvuQueued.Items.Count = 0, "", " (" & lvuQueued.Items.Count & ")")
+        sstTask.TabPages(1).Text = CheckCollection("Failed Task") & If(lvuFailure.Items.Count = 0, "", " (" & lvuFailure.Items.Count & ")")
 
         Application.DoEvents()
 
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
     End Sub
 
 
