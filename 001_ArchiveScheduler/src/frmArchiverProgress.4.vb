@@ -73,11 +73,15 @@ Partial Public Class frmArchiverProgress
 
         If LogTab.GetChanges IsNot Nothing Then
 
-          ' A row that fails to save only gets a RowError. AcceptChanges then marks it unchanged,
-          ' so it is not sent again on a later update.
+          ' A row that fails to save only gets a RowError. It is reported and left pending, so it
+          ' is sent again on a later update.
           adp.ContinueUpdateOnError = True
           adp.Update(LogTab)
-          LogTab.AcceptChanges()
+          If LogTab.HasErrors Then
+            If isShowErrors Then MsgBox(LogTab.GetErrors()(0).RowError & " frmArchiverProgress_Queue")
+          Else
+            LogTab.AcceptChanges()
+          End If
 
         End If
 
