@@ -91,7 +91,7 @@ Partial Public Class frmStartArchiveProcess
             While System.IO.File.Exists(avrFile)
                 If Not IsFileInUse(avrFile) Then Exit While
                 Threading.Thread.Sleep(1000)
-                MsgBox("avrFile Modified  :" & avrFile)
+                If isShowErrors Then MsgBox("avrFile Modified  :" & avrFile)
                 avrFile = ArchivePath & "\" & rw.Item("DeviceName") & "\" & Format(Now, "yyyyMMdd") & "_" & Format(Now, "HHmmss") & ".avr"
             End While
             If System.IO.File.Exists(avrFile) Then
@@ -115,21 +115,21 @@ Partial Public Class frmStartArchiveProcess
             Dim frm As Form1 = Application.OpenForms().Item("Form1")
 
 
-            ' These handlers are removed only when a status event reports the full size.
-            AddHandler frm.AxLightWeightOcx1.OnConnectionLoss, AddressOf LWConnectionLoss
-            AddHandler frm.AxLightWeightOcx1.ArchiveStatusEvent, AddressOf LWArchiveStatusEvent
-
             Dim handle As UInteger
 
             With frm.AxLightWeightOcx1
-
-
-                handle = .OpenArchiveStream(rw.Item("IP").ToString, CInt(rw.Item("Port")), rw.Item("xCID").ToString, CUInt(rw.Item("xUTCStartTime")), CUInt(rw.Item("xUTCEndTime")), IsValue, 1, avrFile, 0, rw("UserName").ToString, CStr(rw.Item("PassCode")))
 
                 ' The part of MaskValue before the first "|" is a comma list of channel numbers,
                 ' so "1,2,5|..." adds channels 1, 2 and 5. A MaskValue without "|" makes Mid
                 ' throw.
                 Dim Masks = Mid(rw.Item("MaskValue"), 1, InStr(rw.Item("MaskValue"), "|") - 1).Split(",")
+
+                handle = .OpenArchiveStream(rw.Item("IP").ToString, CInt(rw.Item("Port")), rw.Item("xCID").ToString, CUInt(rw.Item("xUTCStartTime")), CUInt(rw.Item("xUTCEndTime")), IsValue, 1, avrFile, 0, rw("UserName").ToString, CStr(rw.Item("PassCode")))
+
+                ' These handlers are removed when the archive completes, the connection is lost or
+                ' the start fails.
+                AddHandler frm.AxLightWeightOcx1.OnConnectionLoss, AddressOf LWConnectionLoss
+                AddHandler frm.AxLightWeightOcx1.ArchiveStatusEvent, AddressOf LWArchiveStatusEvent
 
                 For index = 0 To UBound(Masks)
                     .AddArchiveChannel(handle, CInt(Masks(index)))
@@ -154,6 +154,9 @@ Partial Public Class frmStartArchiveProcess
                             ArchiveProgressPercentage = 0
                             Exit Do
                         ElseIf (ArchiveProgressPercentage = -1) Then
+                            RemoveHandler frm.AxLightWeightOcx1.OnConnectionLoss, AddressOf LWConnectionLoss
+                            RemoveHandler frm.AxLightWeightOcx1.ArchiveStatusEvent, AddressOf LWArchiveStatusEvent
+                            .CloseArchiveStream(handle)
                             RaiseEvent OnNetworkLoss(rw)
                             ArchiveProgressPercentage = 0
                             Exit Do
@@ -164,7 +167,11 @@ Partial Public Class frmStartArchiveProcess
 
 
                 Catch ex As Exception
-
+                    RemoveHandler frm.AxLightWeightOcx1.OnConnectionLoss, AddressOf LWConnectionLoss
+                    RemoveHandler frm.AxLightWeightOcx1.ArchiveStatusEvent, AddressOf LWArchiveStatusEvent
+                    RaiseEvent ProcessMessageStatus("~~" & ex.Message & "~~")
+                    RaiseEvent DeviceNotReachable(rw)
+                    .CloseArchiveStream(handle)
                 End Try
 
             End With
