@@ -141,9 +141,9 @@ Public Class frmDiagnostic
                     strVersion = strVersion & "Size = " & finfo.Length
                     If strLast <> strVersion Then
                         ' The old copy is unregistered before it is overwritten and the new copy
-                        ' is registered afterwards. Shell returns without waiting for Regsvr32 to
-                        ' finish.
-                        Shell("Regsvr32  -u -s """ & fVersion.FileName & """", 2)
+                        ' is registered afterwards. The copy waits until the unregistering Regsvr32
+                        ' has finished.
+                        Shell("Regsvr32  -u -s """ & fVersion.FileName & """", 2, True)
                         IO.File.Copy(oc.FullName, fVersion.FileName, True)
                         Shell("Regsvr32  -s """ & fVersion.FileName & """", 2)
                         msg = "Updating " & syspath & oc.Name
