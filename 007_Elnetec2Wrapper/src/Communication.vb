@@ -16,18 +16,19 @@ Public Class Communication
     End Sub
     Public Sub GetDataForLiveStreamPSIA(ByVal Ip As String, ByVal Port As String, ByVal Username As String, ByVal Passcode As String, ByVal EncryptedUserName As String, ByVal devicename As String, ByVal StreamID As Integer)
         Dim t As New System.Threading.Thread(AddressOf GetDataPSIA)
-        t.Start(Ip & "|" & Port & "|" & Username & "|" & Passcode & "|" & devicename & "|" & EncryptedUserName & "|" & StreamID)
+        t.Start(New String() {Ip, Port, Username, Passcode, devicename, EncryptedUserName, CStr(StreamID)})
     End Sub
     Public Sub GetDataPSIA(ByVal Info As Object)
         Try
             Dim inf As String
-            inf = CType(Info, String)
-            Dim InfoArr() As String = inf.Split("|")
+            inf = TryCast(Info, String)
+            Dim InfoArr() As String = If(inf Is Nothing, CType(Info, String()), inf.Split("|"))
             Dim xmlHttpNET As XMLHTTP = New XMLHTTPClass
+            Dim xAckno As String, xUrl As String = "", xmlHttpPost As String
 
             'Call to Stream Request
             Randomize()
-            xUrl = "http://" & InfoArr(2) & ":" & InfoArr(3) & "@" & InfoArr(0) & ":" & InfoArr(1)
+            xUrl = "http://" & Uri.EscapeDataString(InfoArr(2)) & ":" & Uri.EscapeDataString(InfoArr(3)) & "@" & InfoArr(0) & ":" & InfoArr(1)
             xUrl = xUrl & "/PSIA/Custom/EverFocus?x=" & Replace(Rnd(), ".", "")
             xmlHttpNET.open("GET", xUrl, False, InfoArr(2), InfoArr(3))
             xmlHttpNET.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
@@ -81,14 +82,15 @@ Public Class Communication
     End Sub
     Public Sub GetDataForLiveStreamNEVIO(ByVal Ip As String, ByVal Port As String, ByVal Username As String, ByVal Passcode As String, ByVal devicename As String, ByVal StreamID As Integer)
         Dim t As New System.Threading.Thread(AddressOf GetDataNEVIO)
-        t.Start(Ip & "|" & Port & "|" & Username & "|" & Passcode & "|" & devicename & "|" & StreamID)
+        t.Start(New String() {Ip, Port, Username, Passcode, devicename, CStr(StreamID)})
     End Sub
 
     Public Sub GetDataNEVIO(ByVal Info As Object)
         Try
+            Dim xAckno As String = "", cid As String = "", xmlHttpPost As String
             Dim inf As String
-            inf = CType(Info, String)
-            Dim InfoArr() As String = inf.Split("|")
+            inf = TryCast(Info, String)
+            Dim InfoArr() As String = If(inf Is Nothing, CType(Info, String()), inf.Split("|"))
             Dim cred As System.Net.NetworkCredential
             Dim RequestStream As System.IO.Stream
             Dim ResponseStream As System.IO.Stream
@@ -106,7 +108,7 @@ Public Class Communication
             Dim CGI As String
             Try
                 Packet = "video=2&xml=<CMD>00010101</CMD>"
-                CGI = "http://" & InfoArr(2) & ":" & InfoArr(3) & "@" & InfoArr(0) & ":" & InfoArr(1) & "/cgi-bin/cgiStream?x=" & Replace(Rnd(), ".", "")
+                CGI = "http://" & Uri.EscapeDataString(InfoArr(2)) & ":" & Uri.EscapeDataString(InfoArr(3)) & "@" & InfoArr(0) & ":" & InfoArr(1) & "/cgi-bin/cgiStream?x=" & Replace(Rnd(), ".", "")
                 cred = New System.Net.NetworkCredential(InfoArr(2), InfoArr(3))
                 byteEncoding = New System.Text.ASCIIEncoding
                 requestBuffer = byteEncoding.GetBytes(Packet)
@@ -125,6 +127,7 @@ Public Class Communication
 
                     RequestStream = .GetRequestStream()
                     RequestStream.Write(requestBuffer, 0, requestBuffer.Length)
+                    RequestStream.Close()
 
                     WebResponse = .GetResponse()
                     ResponseStream = WebResponse.GetResponseStream()
@@ -137,7 +140,8 @@ Public Class Communication
 
 
             Catch ex As Exception
-
+                RaiseEvent DeviceNotReachable(ex.Message)
+                Exit Sub
             End Try
             cid = General.getACKValueOf(xAckno, "CID")
             UserName = General.getACKValueOf(xAckno, "USERNAME")
@@ -210,21 +214,20 @@ Public Class Communication
     End Sub
     Public Sub GetRecordingSettingsPSIA(ByVal Ip As String, ByVal Port As String, ByVal Username As String, ByVal Passcode As String)
         Dim t As New System.Threading.Thread(AddressOf GetRecordSettingsPSIA)
-        t.Start(Ip & "|" & Port & "|" & Username & "|" & Passcode)
+        t.Start(New String() {Ip, Port, Username, Passcode})
     End Sub
     Private Sub GetRecordSettingsPSIA(ByVal Info As Object)
 
         Try
-            Dim inf As String
-            inf = CType(Info, String)
-            Dim InfoArr() As String = inf.Split("|")
+            Dim xAckno As String, xUrl As String
+            Dim InfoArr() As String = CType(Info, String())
 
             Dim xmlHttpNET As XMLHTTP
             xmlHttpNET = New XMLHTTPClass
 
             'Call to Stream Request
             Randomize()
-            xUrl = "http://" & InfoArr(2) & ":" & InfoArr(3) & "@" & InfoArr(0) & ":" & InfoArr(1)
+            xUrl = "http://" & Uri.EscapeDataString(InfoArr(2)) & ":" & Uri.EscapeDataString(InfoArr(3)) & "@" & InfoArr(0) & ":" & InfoArr(1)
             xUrl = xUrl & "/PSIA/Custom/EverFocus?x=" & Replace(Rnd(), ".", "")
             xmlHttpNET.open("GET", xUrl, False, InfoArr(2), InfoArr(3))
             xmlHttpNET.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
@@ -238,7 +241,7 @@ Public Class Communication
 
             'Sub to check stream enabled disabled
             Randomize()
-            xmlHttpNET.open("GET", "http://" & InfoArr(2) & ":" & InfoArr(3) & "@" & InfoArr(0) & ":" & InfoArr(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", ""), False, InfoArr(2), InfoArr(3))
+            xmlHttpNET.open("GET", "http://" & Uri.EscapeDataString(InfoArr(2)) & ":" & Uri.EscapeDataString(InfoArr(3)) & "@" & InfoArr(0) & ":" & InfoArr(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", ""), False, InfoArr(2), InfoArr(3))
             xmlHttpNET.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
             xmlHttpNET.send()
             Dim xs As String
@@ -263,20 +266,21 @@ Public Class Communication
 
     Public Sub GetRecordSettingsNEVIO(ByVal Ip As String, ByVal Port As String, ByVal Username As String, ByVal Passcode As String, ByVal devicename As String, ByVal StreamID As Integer)
         Dim t As New System.Threading.Thread(AddressOf GetRecordSettingsNEVIO)
-        t.Start(Ip & "|" & Port & "|" & Username & "|" & Passcode & "|" & devicename & "|" & StreamID)
+        t.Start(New String() {Ip, Port, Username, Passcode, devicename, CStr(StreamID)})
     End Sub
     Public Sub GetRecordSettingsNEVIO(ByVal Info As Object)
         Try
+            Dim xAckno As String, xmlHttpPost As String
             Dim inf As String
-            inf = CType(Info, String)
-            Dim InfoArr() As String = inf.Split("|")
+            inf = TryCast(Info, String)
+            Dim InfoArr() As String = If(inf Is Nothing, CType(Info, String()), inf.Split("|"))
 
             Dim xmlHttpNET As XMLHTTP
             xmlHttpNET = New XMLHTTPClass
 
             'Sub to check stream enabled disabled
             Randomize()
-            Dim STREAMID As Integer
+            Dim STREAMID As String
             xmlHttpPost = "video=2&xml=<CMD>00030202</CMD>"
             xmlHttpNET.open("post", "http://" & InfoArr(0) & ":" & InfoArr(1) & "/cgi-bin/cgiStream?x=" & Replace(Rnd(), ".", ""), False, InfoArr(2), InfoArr(3))
             xmlHttpNET.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
@@ -293,13 +297,14 @@ Public Class Communication
     End Sub
     Public Sub GetRecordSettingsNEVIOForEVS(ByVal Ip As String, ByVal Port As String, ByVal Username As String, ByVal Passcode As String, ByVal devicename As String, ByVal StreamID As Integer)
         Dim t As New System.Threading.Thread(AddressOf GetRecordSettingsNEVIOForEVS)
-        t.Start(Ip & "|" & Port & "|" & Username & "|" & Passcode & "|" & devicename & "|" & StreamID)
+        t.Start(New String() {Ip, Port, Username, Passcode, devicename, CStr(StreamID)})
     End Sub
     Public Sub GetRecordSettingsNEVIOForEVS(ByVal Info As Object)
         Try
+            Dim xAckno As String, xmlHttpPost As String
             Dim inf As String
-            inf = CType(Info, String)
-            Dim InfoArr() As String = inf.Split("|")
+            inf = TryCast(Info, String)
+            Dim InfoArr() As String = If(inf Is Nothing, CType(Info, String()), inf.Split("|"))
 
             Dim xmlHttpNET As XMLHTTP
             xmlHttpNET = New XMLHTTPClass
