@@ -25,7 +25,7 @@ Public Class Communication
             ' would shift every later index.
             Dim information() As String = CType(Info, String).Split("|")
             Dim ControlPanel As String = ""
-            url = "http://" & information(2) & ":" & information(3) & "@" & information(0) & ":" & information(1)
+            url = "http://" & Uri.EscapeDataString(information(2)) & ":" & Uri.EscapeDataString(information(3)) & "@" & information(0) & ":" & information(1)
             ' Booleans were joined as their text, so this compares against "True". This flag wins
             ' when both are set. When neither is set, the method ends without raising any event.
             If information(6) = "True" Then
@@ -42,12 +42,13 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     Dim responseFromServer As String = reader.ReadToEnd
                     ' The body is passed on as read, without parsing.
                     RaiseEvent LiveStreamInfoRecievedForDynacolor(responseFromServer)
+                    End Using
                 End With
 
             ElseIf information(7) = "True" Then
@@ -63,10 +64,11 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential2
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     ControlPanel = reader.ReadToEnd
+                    End Using
                 End With
                 ' InStr returns the match position, and any nonzero position counts as True. This
                 ' catches a 401 text inside a body that came with a success status. A real 401
@@ -86,10 +88,11 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential2
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     ControlPanel = reader.ReadToEnd
+                    End Using
                 End With
                 Dim Stream1EnabledStatus, Stream2EnabledStatus As Boolean
                 Dim Stream1VideoCodecType, Stream2VideoCodecType As String
@@ -128,7 +131,7 @@ Public Class Communication
             Dim url As String
             Dim information() As String = CType(Info, String).Split("|")
             Dim ControlPanel As String = ""
-            url = "http://" & information(2) & ":" & information(3) & "@" & information(0) & ":" & information(1)
+            url = "http://" & Uri.EscapeDataString(information(2)) & ":" & Uri.EscapeDataString(information(3)) & "@" & information(0) & ":" & information(1)
             If information(6) = "True" Then
 
                 Dim URL2fetchStreamValues As String = url & "/cgi-bin/ret.cgi"
@@ -139,12 +142,13 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     Dim responseFromServer As String = reader.ReadToEnd
                     ' Any completed response counts as online. The body is not inspected.
                     RaiseEvent DeviceOnline()
+                    End Using
                 End With
 
             ElseIf information(7) = "True" Then
@@ -158,10 +162,11 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential2
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     ControlPanel = reader.ReadToEnd
+                    End Using
                 End With
                 If InStr(ControlPanel.ToLower, "401 unauthorized") Then
                     RaiseEvent DeviceNotReachable(ControlPanel)
@@ -176,10 +181,11 @@ Public Class Communication
                     .UseDefaultCredentials = False
                     .Credentials = networkCredential2
                     .Proxy = Nothing
-                    Dim response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
+                    Using response As HttpWebResponse = CType(.GetResponse(), HttpWebResponse)
                     Dim dataStream As Stream = response.GetResponseStream()
                     Dim reader As New StreamReader(dataStream)
                     ControlPanel = reader.ReadToEnd
+                    End Using
                 End With
                 Dim Stream1EnabledStatus, Stream2EnabledStatus As Boolean
                 Dim Stream1VideoCodecType, Stream2VideoCodecType As String
