@@ -18,7 +18,13 @@ Public Class frmResolveHost
     Private Sub frmThrd(ByVal URL As String)
         TobeResolved = URL
 
-        Dim request As System.Net.HttpWebRequest = Net.WebRequest.Create(URL)
+        Dim request As System.Net.HttpWebRequest
+        Try
+            request = Net.WebRequest.Create(URL)
+        Catch ex As Exception
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Dispose))
+            Return
+        End Try
         Dim response As Net.HttpWebResponse
 
         Try
@@ -26,6 +32,7 @@ Public Class frmResolveHost
             request.AllowAutoRedirect = True
             request.UseDefaultCredentials = False
             response = request.GetResponse
+            response.Close()
             ResolvedURL = request.Address.AbsoluteUri.ToString
             ResolvedURL = ResolvedURL.Substring(7).Replace("/", "").Trim
             RaiseEvent ResolvedDDNS(ResolvedURL)
@@ -35,7 +42,7 @@ Public Class frmResolveHost
             ResolvedURL = request.Address.AbsoluteUri.ToString
             ResolvedURL = ResolvedURL.Substring(7).Replace("/", "").Trim
             RaiseEvent ResolvedDDNS(ResolvedURL)
-            Me.Dispose()
+            If Not Me.IsDisposed Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Dispose))
         End Try
 
     End Sub
