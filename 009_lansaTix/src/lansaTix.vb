@@ -318,10 +318,8 @@ Public Class lansaTix
     End Sub
     Public Sub RecordingStatus(ByVal RecordingStatus As Boolean, ByVal RecordingType As String)
         Try
-            Dim MyThread1 As New Thread(AddressOf subRecordingStatus)
-            ' CStr of a Boolean gives "True" or "False", which Boolean.Parse on the worker thread
-            ' accepts.
-            MyThread1.Start(CStr(RecordingStatus) & "|" & RecordingType)
+            ' Queued to the UI thread's message loop, so updates are applied in call order.
+            Me.BeginInvoke(New delegateRecordingStatus(AddressOf subRecordingStatus1), New Object() {RecordingStatus, RecordingType})
         Catch ex As Exception
         End Try
     End Sub
@@ -776,6 +774,7 @@ Public Class lansaTix
         End Get
         Set(value As Boolean)
             ' Device Info is never hidden by this setter.
+            _ShowContextMenu = value
             If value = False Then
                 CloseStreamToolStripMenuItem.Visible = False
                 FullScreenToolStripMenuItem1.Visible = False
