@@ -11,6 +11,7 @@ Module General
     Public g_TitleMessageBox As String = "PowerVideo Plus"
     Public g_ApplicationName As String = "PowerVideo Plus"
     Public g_Manufacture As String = "DordaLia"
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
     ''' <summary>
     ''' Returns the translated text only when chkLanguageDB is True and ClanguageCol holds item as a
     ''' key. Otherwise, or if the lookup throws, item comes back unchanged.
@@ -57,10 +58,14 @@ Module General
                         theTitle = Nothing
 
                         Dim imageTitle As Bitmap = CType(Image.FromFile(imageNameTitle), Bitmap)
-                        frm.Icon = Icon.FromHandle(imageTitle.GetHicon())
+                        Dim hIconTitle As IntPtr = imageTitle.GetHicon()
+                        Dim iconTitle As Icon = Icon.FromHandle(hIconTitle)
+                        frm.Icon = CType(iconTitle.Clone(), Icon)
+                        iconTitle.Dispose()
                         ' Image.FromFile keeps Title.ico locked until the bitmap is disposed,
                         ' which would stop the next call from overwriting it.
                         imageTitle.Dispose()
+                        DestroyIcon(hIconTitle)
                     Catch exT As Exception
 
                     End Try
