@@ -98,8 +98,8 @@ Module Module1
         FormRound.StartFigure()
         FormRound.AddArc(New Rectangle(0, 0, 17, 17), 180, 90)
         FormRound.AddArc(New Rectangle(FormName.Width - 17, 0, 17, 20), -90, 90)
-        FormRound.AddArc(New Rectangle(FormName.Width - 40, FormName.Height, 40, 40), 0, 90)
-        FormRound.AddArc(New Rectangle(0, FormName.Height, 40, 40), 90, 90)
+        FormRound.AddArc(New Rectangle(FormName.Width - 40, FormName.Height - 40, 40, 40), 0, 90)
+        FormRound.AddArc(New Rectangle(0, FormName.Height - 40, 40, 40), 90, 90)
         FormRound.CloseFigure()
         FormName.Region = New Region(FormRound)
 
