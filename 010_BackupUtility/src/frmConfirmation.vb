@@ -61,6 +61,8 @@ Public Class frmConfirmation
                         odr = cmd.ExecuteReader()
                         ' If no user matches, the User cell stays empty.
                         If odr.Read Then .Rows(0).Cells(1).Value = odr("UserName")
+                        odr.Close()
+                        cmd.Dispose()
                     ElseIf TableName = "PageMaster" Then
                         Dim sql As String
                         Dim odr As OleDbDataReader
@@ -81,6 +83,8 @@ Public Class frmConfirmation
                         cmd.Parameters.AddWithValue("@UserID", FilteredRow("UserID"))
                         odr = cmd.ExecuteReader()
                         If odr.Read Then .Rows(0).Cells(3).Value = odr("UserName")
+                        odr.Close()
+                        cmd.Dispose()
                     End If
 
                     For i As Integer = 0 To .Columns.Count - 1
@@ -113,6 +117,8 @@ Public Class frmConfirmation
                         cmd.Parameters.AddWithValue("@UserID", FilteredRow("UserID"))
                         odr = cmd.ExecuteReader()
                         If odr.Read Then .Rows(0).Cells(1).Value = odr("UserName")
+                        odr.Close()
+                        cmd.Dispose()
                     ElseIf TableName = "PageMaster" Then
                         Dim sql As String
                         Dim odr As OleDbDataReader
@@ -131,6 +137,8 @@ Public Class frmConfirmation
                         cmd.Parameters.AddWithValue("@UserID", FilteredRow("UserID"))
                         odr = cmd.ExecuteReader()
                         If odr.Read Then .Rows(0).Cells(3).Value = odr("UserName")
+                        odr.Close()
+                        cmd.Dispose()
                     End If
 
                     For i As Integer = 0 To .Columns.Count - 1
