@@ -192,6 +192,7 @@ Public Class Form1
         Dim drvinfo As System.IO.DriveInfo
         Dim flagpath As Integer = 0
         Dim dir1 As IO.DirectoryInfo
+        Dim recordingstopped As Boolean = False
         Try
             Dim comman1 As OleDbCommand
             Dim recPath As String
@@ -215,7 +216,7 @@ Public Class Form1
                 adp3 = New OleDbDataAdapter("select path from StoragePath where isEnabled=True", connectionObj)
                 dtab1.Clear()
                 adp3.Fill(dtab1)
-                recPath = ElneTec2Wrapper1.RecordPath
+                recPath = dtab1.Rows(0).Item("path")
             End If
 
 StartChecking:
@@ -256,6 +257,8 @@ StartChecking:
                         comman.Parameters.AddWithValue("@srno", dtab3.Rows(i).Item("srno"))
                         comman.ExecuteNonQuery()
 
+                        recPath = dtab3.Rows(i).Item("Path")
+                        Timer3.Enabled = True
                         ' Restarts the check from the top after the enabled row changes.
                         GoTo StartChecking
 
@@ -264,6 +267,7 @@ StartChecking:
              
                 If flagenable = 0 Then
                     EventLog.WriteEntry("Recorder", "No drive exist.", EventLogEntryType.Warning)
+                    Timer3.Enabled = True
                     Exit Sub
                    
                 End If
@@ -288,6 +292,7 @@ StartChecking:
 
 
                 enablerecordtimerflag = False
+                recordingstopped = True
                 Timer3.Enabled = False
 ' First pass (flagpath 0) looks for another drive with room. If none is found, flagpath becomes 2
 ' and the second pass deletes the oldest recordings instead.
@@ -387,16 +392,16 @@ CheckNext:
                     ' is deleted, and checking and recording are re-armed on the current path.
                     If dtab9.Rows(0).Item("Overwrite") = True Then
                         For Each Myfile As FileInfo In OldestFileNames
-                            filesize += Myfile.Length / 1024 / 1024
 
-                            ' The size of .jpg and .bmp files is added to filesize before this
-                            ' test. Skipped images therefore still count toward releasespace even
-                            ' though they are never deleted.
+                            ' .jpg and .bmp files are skipped by this test and do not count
+                            ' toward releasespace.
                             If Path.GetExtension(Myfile.FullName.ToString) <> ".jpg" And Path.GetExtension(Myfile.FullName.ToString) <> ".bmp" Then
                                 Try
 
                                     If (File.Exists(Myfile.FullName.ToString)) Then
+                                        Dim deletedsize As Double = Myfile.Length / 1024 / 1024
                                         File.Delete(Myfile.FullName.ToString)
+                                        filesize += deletedsize
                                         ' Each deletion is appended to a log file in the startup
                                         ' folder.
                                         File.AppendAllText(Application.StartupPath + "/DeleteFilesLogRecord.txt", Now() & " : " & Myfile.FullName.ToString & vbNewLine)
@@ -407,9 +412,8 @@ CheckNext:
                                 End Try
                             End If
 
-                            ' releasespace is read from row index count, not from the drive being
-                            ' cleared. count is only reset when it passes the last row.
-                            If filesize >= dtab2.Rows(count).Item("releasespace") Then
+                            ' releasespace is read from the row of the drive being cleared.
+                            If filesize >= datab5.Rows(0).Item("releasespace") Then
                                 Exit For
                             End If
                         Next
@@ -460,7 +464,11 @@ CheckNext:
 
                         ElneTec3Wrapper1.RecordPath = dtab.Rows(0).Item("Path")
 
-                        ElneTec3Wrapper1.RecordingType = "Schedule"
+                        If sModelNo = "EVS410" Then
+                            ElneTec3Wrapper1.RecordingType = "Schedule\Channel" & Val(Channel) + 1
+                        Else
+                            ElneTec3Wrapper1.RecordingType = "Schedule"
+                        End If
 
                         ElneTec3Wrapper1.StartRecording()
                     End If
@@ -508,7 +516,11 @@ CheckNext:
                             ElseIf DeviceColl(sModelNo) = "elnetec3" Then
                                 ElneTec3Wrapper1.Visible = True
                                 ElneTec3Wrapper1.RecordPath = dtab.Rows(0).Item("Path")
-                                ElneTec3Wrapper1.RecordingType = "Schedule"
+                                If sModelNo = "EVS410" Then
+                                    ElneTec3Wrapper1.RecordingType = "Schedule\Channel" & Val(Channel) + 1
+                                Else
+                                    ElneTec3Wrapper1.RecordingType = "Schedule"
+                                End If
                                 ElneTec3Wrapper1.StartRecording()
 
                             End If
@@ -531,7 +543,17 @@ CheckNext:
             End If
 
         Catch ex As Exception
-
+            Timer3.Enabled = True
+            If recordingstopped = True Then
+                Try
+                    If DeviceColl(sModelNo) = "elnetec2" Then
+                        ElneTec2Wrapper1.StartRecording()
+                    ElseIf DeviceColl(sModelNo) = "elnetec3" Then
+                        ElneTec3Wrapper1.StartRecording()
+                    End If
+                Catch ex2 As Exception
+                End Try
+            End If
 
         End Try
 
@@ -548,9 +570,9 @@ CheckNext:
 
         For i = 0 To My.Computer.FileSystem.Drives.Count - 1
 
-            ' Drive names carry a trailing backslash, as in "C:\". The Contains test is
-            ' case-sensitive, so "c:\rec" does not match.
-            If (st1.Contains(My.Computer.FileSystem.Drives.Item(i).Name) = True) Then
+            ' Drive names carry a trailing backslash, as in "C:\". The Contains test ignores
+            ' case, so "c:\rec" also matches.
+            If (st1.ToUpper().Contains(My.Computer.FileSystem.Drives.Item(i).Name.ToUpper()) = True) Then
                 k = 1
                 Exit For
             End If
