@@ -46,6 +46,7 @@ Public Class diskSpaceChecker
     ''' UI thread.
     ''' </summary>
     Public Sub checkForFreeDiskSpace()
+        Dim mydadp As System.Data.OleDb.OleDbDataAdapter = Nothing
         Try
 
             ' Free space is read from the drive of the path held before this tick; a path loaded
@@ -55,7 +56,7 @@ Public Class diskSpaceChecker
             ' Free space is in megabytes, so minspace must use that unit too: 5368709120 free
             ' bytes gives 5120.
             Dim MyfreeSpace As Double = myDrive.TotalFreeSpace / (1024 * 1024)
-            Dim mydadp As New System.Data.OleDb.OleDbDataAdapter("Select * From StoragePath Where isEnabled=True", cn)
+            mydadp = New System.Data.OleDb.OleDbDataAdapter("Select * From StoragePath Where isEnabled=True", cn)
             Dim myTabDati As DataTable
 
             ' Cleared first so rows from earlier ticks are not counted.
@@ -80,9 +81,11 @@ Public Class diskSpaceChecker
                 Me.tmDSC.Dispose()
                 RaiseEvent LowDiskSpace(Me._RecordPath)
             End If
-            mydadp.Dispose()
         Catch ex As Exception
         Finally
+            If mydadp IsNot Nothing Then
+                mydadp.Dispose()
+            End If
             GC.Collect()
         End Try
 
@@ -93,6 +96,10 @@ Public Class diskSpaceChecker
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If Me.tmDSC IsNot Nothing Then
+                    Me.tmDSC.Stop()
+                    Me.tmDSC.Dispose()
+                End If
             End If
         End If
         Me.disposedValue = True
