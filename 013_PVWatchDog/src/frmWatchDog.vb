@@ -189,12 +189,12 @@ Public Class frmWatchDog
                             objFileInfo = StorageFolder.GetFiles("*.*v*", SearchOption.AllDirectories)
                             For Each temp As FileInfo In objFileInfo
                                 If IO.File.Exists(temp.FullName.ToString) Then
-                                    ' Keys have the form "dd/MM/yyyy HH:mm:ss|n", where n is a
+                                    ' Keys have the form "yyyy/MM/dd HH:mm:ss|n", where n is a
                                     ' running counter. Two files with the same write time still
                                     ' get distinct keys, and Collection.Add throws on a duplicate
                                     ' key.
-                                    FilesAL.Add(temp.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss") & "|" & sdasd)
-                                    FilesColl.Add(temp.FullName.ToString, temp.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss") & "|" & sdasd, Nothing, Nothing)
+                                    FilesAL.Add(temp.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") & "|" & sdasd)
+                                    FilesColl.Add(temp.FullName.ToString, temp.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") & "|" & sdasd, Nothing, Nothing)
                                     sdasd = sdasd + 1
                                 End If
                             Next
@@ -255,8 +255,8 @@ Public Class frmWatchDog
                                         ' deletes "cam1" if it exists.
                                         Dim delfilename As String = temp.FullName.ToString.Replace(".avi", "")
                                         delfilename = delfilename.Replace(".evf", "")
-                                        ' A failed delete is skipped silently and the loop moves
-                                        ' on, but that file's size has already been counted.
+                                        ' A failed delete is skipped and the loop moves on; the
+                                        ' Catch takes back that file's size if it still exists.
                                         IO.File.Delete(temp.FullName.ToString)
                                         If IO.File.Exists(delfilename) = True Then
                                             IO.File.Delete(delfilename)
@@ -264,7 +264,7 @@ Public Class frmWatchDog
                                         File.AppendAllText(Application.StartupPath & "/DeleteFilesLogScheduler.txt", Now & " : " & temp.FullName.ToString & vbCrLf)
                                     End If
                                 Catch ex As Exception
-
+                                    If IO.File.Exists(temp.FullName.ToString) Then FileSize = FileSize - (temp.Length / 1048576)
                                 End Try
                             End If
                             ' releasespace is always taken from the first StoragePath row by srno,
@@ -363,8 +363,8 @@ Public Class frmWatchDog
                             objFileInfo = StorageFolder.GetFiles("*.*v*", SearchOption.AllDirectories)
                             For Each temp As FileInfo In objFileInfo
                                 If IO.File.Exists(temp.FullName.ToString) Then
-                                    FilesAL.Add(temp.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss") & "|" & sdasd)
-                                    FilesColl.Add(temp.FullName.ToString, temp.LastWriteTime.ToString("dd/MM/yyyy HH:mm:ss") & "|" & sdasd, Nothing, Nothing)
+                                    FilesAL.Add(temp.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") & "|" & sdasd)
+                                    FilesColl.Add(temp.FullName.ToString, temp.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") & "|" & sdasd, Nothing, Nothing)
                                     sdasd = sdasd + 1
                                 End If
                             Next
@@ -413,7 +413,7 @@ Public Class frmWatchDog
                                         File.AppendAllText(Application.StartupPath & "/DeleteFilesLogScheduler.txt", Now & " : " & temp.FullName.ToString & vbCrLf)
                                     End If
                                 Catch ex As Exception
-
+                                    If IO.File.Exists(temp.FullName.ToString) Then FileSize = FileSize - (temp.Length / 1048576)
                                 End Try
                             End If
                             If (FileSize >= SearchStorageDT.Rows(0)("releasespace")) Then
@@ -504,19 +504,27 @@ Public Class frmWatchDog
     ''' rows leave none running. This runs on a worker thread when called from Load.
     ''' </summary>
     Private Sub StorageData()
-        Dim da As New OleDb.OleDbDataAdapter("Select * From StoragePath Where isEnabled=True", cn)
-        Dim dt As New DataTable
-        da.Fill(dt)
-        If dt.Rows.Count = 1 Then
-            For Each drw As DataRow In dt.Rows
-                currentActiveRecordingPath = drw("Path")
-                timDSC = New diskSpaceChecker
-                timDSC.MinimumFreeSpaceLimit = drw("minspace")
-                timDSC.RecordPath = currentActiveRecordingPath
-                timDSC.InitDiskSpaceChecker(5)
-                AddHandler timDSC.LowDiskSpace, AddressOf OnLowDiskSpace
-            Next
-        End If
+        Try
+            Dim da As New OleDb.OleDbDataAdapter("Select * From StoragePath Where isEnabled=True", cn)
+            Dim dt As New DataTable
+            da.Fill(dt)
+            If dt.Rows.Count = 1 Then
+                For Each drw As DataRow In dt.Rows
+                    currentActiveRecordingPath = drw("Path")
+                    timDSC = New diskSpaceChecker
+                    timDSC.MinimumFreeSpaceLimit = drw("minspace")
+                    timDSC.RecordPath = currentActiveRecordingPath
+                    timDSC.InitDiskSpaceChecker(5)
+                    AddHandler timDSC.LowDiskSpace, AddressOf OnLowDiskSpace
+                Next
+            End If
+        Catch ex As Exception
+            If Not Directory.Exists(Application.StartupPath & "\ErrorLog") Then
+                Directory.CreateDirectory(Application.StartupPath & "\ErrorLog")
+            End If
+            LogFileName = Application.StartupPath & "\ErrorLog\WatchdogLog_" & Format(Today.Date, "yyyyMMdd") & ".log"
+            UpdateInLogFile(ex.Message & "StorageData")
+        End Try
     End Sub
 
     ''' <summary>
