@@ -4,7 +4,7 @@ Module General
     Public Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" ( _
         ByVal lpszLongPath As String, _
         ByVal lpszShortPath As String, _
-        ByVal lBuffer As Long) As Long
+        ByVal lBuffer As Integer) As Integer
     Public ConnLang As New OleDbConnection("Provider=Microsoft.jet.OLEDB.4.0.;Data Source=" & _
                                               Application.StartupPath & "\Config\paraL.apl;Jet OLEDB:Database Password=YOUR_DATABASE_PASSWORD")
     Public languageCol As New Collection
