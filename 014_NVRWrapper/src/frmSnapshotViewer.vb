@@ -54,31 +54,29 @@ Public Class frmSnapshotViewer
             Dim cpy_height As Integer = Me.PictureBox1.Height
             Dim i_left As Integer
             Dim i_top As Integer
-            Dim paper_size As System.Drawing.Printing.PaperSize = Me.PrintDocument1.DefaultPageSettings.PaperSize
             ' This centres the picture in hundredths of an inch. For example, paper 850 and
             ' picture 400 give a left of 225; odd results round to even.
-            If cpy_width < paper_size.Width Then
-                i_left = (paper_size.Width - cpy_width) / 2
+            If cpy_width < e.PageBounds.Width Then
+                i_left = (e.PageBounds.Width - cpy_width) / 2
             Else : i_left = 0
             End If
-            If cpy_height < paper_size.Height Then
-                i_top = (paper_size.Height - cpy_height) / 2
+            If cpy_height < e.PageBounds.Height Then
+                i_top = (e.PageBounds.Height - cpy_height) / 2
             Else : i_top = 0
             End If
 
-            paper_size = Nothing
             Dim rect As Rectangle
             If Me.PrintDialog1.PrinterSettings.DefaultPageSettings.Landscape = False Then
                 ' The picture width is clamped to the page width less 40 to keep margins.
-                rect = New Rectangle(i_left + 20, i_top, IIf(cpy_width < e.PageBounds.Width, cpy_width, e.PageBounds.Width - 40), IIf(cpy_width < e.PageBounds.Width, cpy_height, cpy_height - 20))
+                rect = New Rectangle(i_left + 20, i_top, IIf(cpy_width < e.PageBounds.Width, cpy_width, e.PageBounds.Width - 40), IIf(cpy_height < e.PageBounds.Height, cpy_height, e.PageBounds.Height - 40))
             Else
-                rect = New Rectangle(i_left + 20, i_top - 80, IIf(cpy_width < e.PageBounds.Width, cpy_width, e.PageBounds.Width - 40), IIf(cpy_height < e.PageBounds.Height, cpy_height - 40, cpy_height - 20))
+                rect = New Rectangle(i_left + 20, i_top - 80, IIf(cpy_width < e.PageBounds.Width, cpy_width, e.PageBounds.Width - 40), IIf(cpy_height < e.PageBounds.Height, cpy_height - 40, e.PageBounds.Height - 40))
             End If
 
 
             e.Graphics.DrawImage(PictureBox1.Image, rect)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -117,7 +115,7 @@ Public Class frmSnapshotViewer
             PrintDialog1.Document.Print()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
