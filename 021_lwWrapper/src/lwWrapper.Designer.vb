@@ -7,9 +7,12 @@ Partial Class lwWrapper
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
             Dim ctrl As Control
-            For Each ctrl In Me.Controls
-                ctrl.Dispose()
-            Next
+            If disposing Then
+                For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+                    ctrl = Me.Controls(i)
+                    ctrl.Dispose()
+                Next
+            End If
 
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
