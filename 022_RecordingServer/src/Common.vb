@@ -9,7 +9,9 @@ Module Common
             xStartString = "<" & sAck & ">"
             ' Start is the tag position plus Len(sAck) plus 2 for "<" and ">". For "<id>42</id>"
             ' and "id": 1 + 2 + 2 = 5.
-            nStart = InStr(1, xAckNo, xStartString) + Len(sAck) + 2
+            nStart = InStr(1, xAckNo, xStartString)
+            If nStart = 0 Then Return "err"
+            nStart = nStart + Len(sAck) + 2
             xStartString = "</" & sAck & ">"
             ' Only the first closing tag counts. In the example it is at 7, so Mid(xAckNo, 5, 2)
             ' gives "42".
