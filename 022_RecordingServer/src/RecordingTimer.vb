@@ -50,7 +50,9 @@ Public Class RecordingTimer : Implements IDisposable
     End Sub
 
     Public Sub DisposeRecordTimer()
-        tm.Enabled = False
+        If Not tm Is Nothing Then
+            tm.Enabled = False
+        End If
         If Not tmRecordStatus Is Nothing Then
             tmRecordStatus.Enabled = False
         End If
@@ -75,6 +77,14 @@ Public Class RecordingTimer : Implements IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If Not tm Is Nothing Then
+                    RemoveHandler tm.Elapsed, AddressOf OnTimed
+                    tm.Dispose()
+                End If
+                If Not tmRecordStatus Is Nothing Then
+                    RemoveHandler tmRecordStatus.Elapsed, AddressOf RecordCheckTimed
+                    tmRecordStatus.Dispose()
+                End If
             End If
         End If
         Me.disposedValue = True
