@@ -282,6 +282,7 @@ Module StartUpMain
 			Ip = Ip & ":80"
 			arr = Ip.Split(":")
 		End If
+		Try
 		For QCounter As Integer = 0 To 2
 			adp = New OleDbDataAdapter(qryList(QCounter), connectionObj)
 			dt.Clear()
@@ -302,6 +303,13 @@ Module StartUpMain
 				End If
 			End If
 		Next
+		Catch ex As Exception
+			If Not System.IO.Directory.Exists(Application.StartupPath & "\ErrorLog") Then
+				System.IO.Directory.CreateDirectory(Application.StartupPath & "\ErrorLog")
+			End If
+			LogFileName = Application.StartupPath & "\ErrorLog\ScheduleLog_" & Format(Today.Date, "yyyyMMdd") & ".log"
+			UpdateInLogFile(ex.Message & "==GetPrioritizedScheduledDataDDNS")
+		End Try
 	End Sub
 
     Public Sub SetDeviceModel()
@@ -558,6 +566,11 @@ Module StartUpMain
                                 adp.Fill(dt)
                             Catch ex As Exception
                                 Thread.Sleep(2000)
+                                Try
+                                    dt.Clear()
+                                    adp.Fill(dt)
+                                Catch ex2 As Exception
+                                End Try
                             End Try
                             If dt.Rows.Count <> 0 Then
                                 If counter = 1 Then
