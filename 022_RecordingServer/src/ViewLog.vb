@@ -6,14 +6,15 @@ Public Class ViewLog
     ''' Search offset used in arithmetic below. It is reset only in the Catch of
     ''' tsBtnSearchNext_Click.
     ''' </summary>
-    Dim startLocation As String = 1
+    Dim startLocation As String = 0
     Dim strLogFile As String
     Delegate Sub DelShowLogfile(ByVal logFile As String)
 
     Private Sub ToolStripButton1DeleteLogs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1DeleteLogs.Click
-        ' Existence is checked on the path built at load time, but the file deleted below is built
-        ' from the picker's current date.
-        If System.IO.File.Exists(strLogFile) = True Then
+        ' Existence is checked on the same path as the file deleted below, built from the
+        ' picker's current date.
+        If System.IO.File.Exists(Application.StartupPath & "\Log\RecordingServer\" & "RecordingServerLog_" & _
+                Format(DTP1.Value, "yyyyMMdd") & ".log") = True Then
             If MsgBox(CheckCollection("Are you sure you want to clear logs?"), _
              MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 System.IO.File.Delete(Application.StartupPath & "\Log\RecordingServer\" & "RecordingServerLog_" & _
@@ -100,7 +101,11 @@ Public Class ViewLog
         txtLogs.Text = ""
         If IO.File.Exists(Logfile) = True Then
 
-            txtLogs.Text = System.IO.File.ReadAllText(Logfile)
+            Try
+                txtLogs.Text = System.IO.File.ReadAllText(Logfile)
+            Catch ex As Exception
+                txtLogs.Text = ex.Message
+            End Try
             txtLogs.Font = New Font("arial", 8, FontStyle.Regular, GraphicsUnit.Point)
             txtLogs.Visible = True
         Else
@@ -121,9 +126,9 @@ Public Class ViewLog
         With txtLogs
             Try
                 .ShowSelectionMargin = True
-                ' Find searches from startLocation plus the term length to the end of the text,
+                ' Find searches from startLocation to the end of the text,
                 ' and the match index becomes the selection start.
-                .SelectionStart = .Find(tsTxtSearch.Text, startLocation + tsTxtSearch.TextLength, Len(.Text), RichTextBoxFinds.None)
+                .SelectionStart = .Find(tsTxtSearch.Text, startLocation, Len(.Text), RichTextBoxFinds.None)
                 .SelectionLength = Len(tsTxtSearch.Text)
                 .Focus()
                 startLocation = .Find(tsTxtSearch.Text, startLocation, .TextLength, RichTextBoxFinds.None)
@@ -131,9 +136,9 @@ Public Class ViewLog
                 ' startLocation at 13.
                 startLocation = startLocation + tsTxtSearch.TextLength
             Catch ex As Exception
-                ' When a Find call or the selection assignment throws, the search restarts near
+                ' When a Find call or the selection assignment throws, the search restarts at
                 ' the top of the text.
-                startLocation = 1 + tsTxtSearch.TextLength
+                startLocation = 0
             End Try
 
         End With
