@@ -1,7 +1,7 @@
 Imports System.Threading
 Public Class DateChange
     Public Event SystemDateChange(ByVal dt As String)
-    Private SysDate As Date = Format(Date.Today, "yyyy-MMM-dd")
+    Private SysDate As Date = Date.Today
     ''' <summary>
     ''' A Thread starts only once, so a second CheckChange throws.
     ''' </summary>
@@ -12,7 +12,7 @@ Public Class DateChange
     Public Sub sysDateChange()
         While 1 = 1
             ' Polls once a second; the event fires from this thread.
-            If SysDate <> Format(Date.Today, "yyyy-MMM-dd") Then
+            If SysDate <> Date.Today Then
                 SysDate = Date.Today
                 RaiseEvent SystemDateChange(Format(SysDate, "yyyy-MMM-dd"))
             End If
