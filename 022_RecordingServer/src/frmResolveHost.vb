@@ -25,13 +25,15 @@ Public Class frmResolveHost
     End Sub
     Private Sub frmThrd(ByVal URL As String)
         TobeResolved = URL
-        Dim req As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(URL)
+        Dim req As System.Net.HttpWebRequest
         Dim resp As System.Net.HttpWebResponse
         Try
+            req = System.Net.HttpWebRequest.Create(URL)
             System.Windows.Forms.Application.DoEvents()
             req.AllowAutoRedirect = True
             req.UseDefaultCredentials = False
             resp = req.GetResponse
+            resp.Close()
             ResolvedURL = req.Address.AbsoluteUri.ToString
             ResolvedURL = ResolvedURL.Substring(7).Replace("/", "").Trim
             RaiseEvent ResolvedDDNS(ResolvedURL, DDNSName)
@@ -42,7 +44,7 @@ Public Class frmResolveHost
                 ResolvedURL = req.Address.AbsoluteUri.ToString
                 ResolvedURL = ResolvedURL.Substring(7).Replace("/", "").Trim
                 RaiseEvent ResolvedDDNS(ResolvedURL, DDNSName)
-                Me.Dispose()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Dispose))
             Catch ex1 As Exception
             End Try
         End Try
