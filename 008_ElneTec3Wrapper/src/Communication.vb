@@ -26,7 +26,7 @@ Public Class Communication
             xmlHttp = New MSXML2.XMLHTTPClass()
             Randomize()
 
-            xUrl = "http://" & args(2) & ":" & args(3) & "@" & args(0) & ":" & args(1)
+            xUrl = "http://" & Uri.EscapeDataString(args(2)) & ":" & Uri.EscapeDataString(args(3)) & "@" & args(0) & ":" & args(1)
             xUrl = xUrl & "/PSIA/Custom/EverFocus?x=" & Replace(Rnd(), ".", "")
 
             xmlHttp.open("GET", xUrl, False, args(2), args(3))
@@ -106,7 +106,7 @@ Public Class Communication
             xmlHttp = New MSXML2.XMLHTTPClass()
             Randomize()
 
-            xUrl = "http://" & args(2) & ":" & args(3) & "@" & args(0) & ":" & args(1)
+            xUrl = "http://" & Uri.EscapeDataString(args(2)) & ":" & Uri.EscapeDataString(args(3)) & "@" & args(0) & ":" & args(1)
             xUrl = xUrl & "/PSIA/Custom/EverFocus?x=" & Replace(Rnd(), ".", "")
 
             Dim req As System.Net.HttpWebRequest
@@ -152,7 +152,7 @@ Public Class Communication
 
             Randomize()
 
-            xUrl = "http://" & args(2) & ":" & args(3) & "@" & args(0) & ":" & args(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", "")
+            xUrl = "http://" & Uri.EscapeDataString(args(2)) & ":" & Uri.EscapeDataString(args(3)) & "@" & args(0) & ":" & args(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", "")
 
             req = System.Net.HttpWebRequest.Create(xUrl)
             req.Method = "GET"
@@ -210,7 +210,7 @@ Public Class Communication
         Dim args As String() = Action.Split("|")
 
         Try
-            xUrl = "http://" & args(2) & ":" & args(3) & "@" & args(0) & ":" & args(1)
+            xUrl = "http://" & Uri.EscapeDataString(args(2)) & ":" & Uri.EscapeDataString(args(3)) & "@" & args(0) & ":" & args(1)
             xUrl = xUrl & "/PSIA/Custom/EverFocus?x=" & Replace(Rnd(), ".", "")
 
             Dim req As System.Net.HttpWebRequest
@@ -244,7 +244,7 @@ Public Class Communication
             Dim retVal3 As String
 
             Randomize()
-            xUrl = "http://" & args(2) & ":" & args(3) & "@" & args(0) & ":" & args(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", "")
+            xUrl = "http://" & Uri.EscapeDataString(args(2)) & ":" & Uri.EscapeDataString(args(3)) & "@" & args(0) & ":" & args(1) & "/PSIA/Streaming/channels?x=" & Replace(Rnd(), ".", "")
             req = System.Net.HttpWebRequest.Create(xUrl)
             req.Method = "GET"
             req.Proxy = Nothing

@@ -24,7 +24,7 @@ Public Class Communication : Implements IDisposable
 
         Dim Res() As String = Result.Split("|")
         Dim data As String = ""
-        Dim Url As String = "http://" & Res(2) & ":" & Res(3) & "@" & Res(0) & ":" & Res(1) & "/Live.cgi?cmd=register_stream&x=" & Replace(Rnd(), ".", "")
+        Dim Url As String = "http://" & Uri.EscapeDataString(Res(2)) & ":" & Uri.EscapeDataString(Res(3)) & "@" & Res(0) & ":" & Res(1) & "/Live.cgi?cmd=register_stream&x=" & Replace(Rnd(), ".", "")
         Dim myNetworkCredential As NetworkCredential = New NetworkCredential(Res(2), Res(3))
         Dim encoding As ASCIIEncoding = New ASCIIEncoding()
         Dim UserDataBytes() As Byte = encoding.GetBytes(data)
@@ -75,7 +75,7 @@ Public Class Communication : Implements IDisposable
             Dim Res() As String = Result.Split("|")
             Dim Url As String = ""
             Dim data As String = ""
-            Url = "http://" & Res(2) & ":" & Res(3) & "@" & Res(0) & ":" & Res(1) & "/Live.cgi?camera=" & Res(4) & "&cmd=stream_ctrl&video_type=" & IIf(Res(6) = "True", "1", "0") & "&x=" & Replace(Rnd(), ".", "") & "&stream_id=" & Res(5)
+            Url = "http://" & Uri.EscapeDataString(Res(2)) & ":" & Uri.EscapeDataString(Res(3)) & "@" & Res(0) & ":" & Res(1) & "/Live.cgi?camera=" & Res(4) & "&cmd=stream_ctrl&video_type=" & IIf(Res(6) = "True", "1", "0") & "&x=" & Replace(Rnd(), ".", "") & "&stream_id=" & Res(5)
 
             Dim myNetworkCredential As NetworkCredential = New NetworkCredential(Res(2), Res(3))
             Dim encoding As ASCIIEncoding = New ASCIIEncoding()

@@ -52,7 +52,7 @@ Public Class Communication
                 Randomize()
                 ' Rnd() with its dot removed makes each request URL differ, e.g. 0.7055475 becomes
                 ' x=07055475.
-                Dim URLAuth As String = "http://" & data(2) & ":" & data(3) & "@" & data(0) & ":" & data(1) & "/PSIA/System/deviceInfo?x=" + Replace(Rnd(), ".", "")
+                Dim URLAuth As String = "http://" & Uri.EscapeDataString(data(2)) & ":" & Uri.EscapeDataString(data(3)) & "@" & data(0) & ":" & data(1) & "/PSIA/System/deviceInfo?x=" + Replace(Rnd(), ".", "")
                 Dim Mycredential As NetworkCredential = New NetworkCredential(data(2), data(3))
                 Dim myHttpWebRequest As HttpWebRequest = DirectCast(WebRequest.Create(URLAuth), HttpWebRequest)
                 With myHttpWebRequest
@@ -123,9 +123,9 @@ Public Class Communication
                 Dim URLAuth As String
                 ' Models in col960Series use the /cgi-bin/ path; all other DVRs use the root path.
                 If col960Series.Contains(data(7)) Then
-                    URLAuth = "http://" & data(2) & ":" & data(3) & "@" & data(0) & ":" & data(1) & "/cgi-bin/Login_Info.cgi?x=" + Replace(Rnd(), ".", "")
+                    URLAuth = "http://" & Uri.EscapeDataString(data(2)) & ":" & Uri.EscapeDataString(data(3)) & "@" & data(0) & ":" & data(1) & "/cgi-bin/Login_Info.cgi?x=" + Replace(Rnd(), ".", "")
                 Else
-                    URLAuth = "http://" & data(2) & ":" & data(3) & "@" & data(0) & ":" & data(1) & "/Login_Info.cgi?x=" + Replace(Rnd(), ".", "")
+                    URLAuth = "http://" & Uri.EscapeDataString(data(2)) & ":" & Uri.EscapeDataString(data(3)) & "@" & data(0) & ":" & data(1) & "/Login_Info.cgi?x=" + Replace(Rnd(), ".", "")
                 End If
 
                 Dim Mycredential As NetworkCredential = New NetworkCredential(data(2), data(3))

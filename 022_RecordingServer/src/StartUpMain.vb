@@ -201,7 +201,7 @@ Module StartUpMain
 							Else
 								Dim frm1 As New frmResolveHost
 								AddHandler frm1.ResolvedDDNS, AddressOf frm1_ResolvedDDNS
-								frm1.ResolveDDNS("http://" & dtr("UserName") & ":" & dtr("Passcode") & "@" & dtr("ddns") & ".dordaliaddns.com", dtr("ddns"))
+								frm1.ResolveDDNS("http://" & Uri.EscapeDataString(dtr("UserName")) & ":" & Uri.EscapeDataString(dtr("Passcode")) & "@" & dtr("ddns") & ".dordaliaddns.com", dtr("ddns"))
 							End If
 							Thread.Sleep(100)
 
@@ -425,7 +425,7 @@ Module StartUpMain
 							Else
 								Dim frm1 As New frmResolveHost
 								AddHandler frm1.ResolvedDDNS, AddressOf frm1_ResolvedDDNS
-								frm1.ResolveDDNS("http://" & dtr("UserName") & ":" & dtr("Passcode") & "@" & dtr("ddns") & ".dordaliaddns.com", dtr("ddns"))
+								frm1.ResolveDDNS("http://" & Uri.EscapeDataString(dtr("UserName")) & ":" & Uri.EscapeDataString(dtr("Passcode")) & "@" & dtr("ddns") & ".dordaliaddns.com", dtr("ddns"))
 							End If
 							Thread.Sleep(100)
 						Next
