@@ -110,7 +110,9 @@ Public Class Form1
             ' Skips past "<", the tag name and ">", which is Len(sAck) + 2 characters. For a
             ' 2-letter tag the value starts 4 characters after the match. A missing closing tag
             ' gives a negative length, and Mid then throws, so "err" is returned.
-            iStart = InStr(1, xAckNo, sTag) + Len(sAck) + 2
+            iStart = InStr(1, xAckNo, sTag)
+            If iStart = 0 Then Return "err"
+            iStart = iStart + Len(sAck) + 2
             sTag = "</" & sAck & ">"
             iEnd = InStr(1, xAckNo, sTag)
             getACKValueOf = Mid(xAckNo, iStart, iEnd - iStart)

@@ -42,7 +42,9 @@ Module General
             xStartTag = "<" & sAck & ">"
             ' For example, with "<a>12</a>" and tag "a", start is 1+1+2=4, end is 6, and the
             ' result is "12". A missing end tag gives a negative length, and the result is "err".
-            xStartPosition = InStr(1, xAckNo, xStartTag) + Len(sAck) + 2
+            xStartPosition = InStr(1, xAckNo, xStartTag)
+            If xStartPosition = 0 Then Return "err"
+            xStartPosition = xStartPosition + Len(sAck) + 2
             xEndTag = "</" & sAck & ">"
             xEndPosition = InStr(1, xAckNo, xEndTag)
 
