@@ -2,7 +2,7 @@ Public Class DateChange
 
     Public Event SystemDateChange(ByVal dt As String)
 
-    Dim SysDate As Date = Format(Date.Today, "yyyy-MMM-dd")
+    Dim SysDate As Date = Date.Today
     ''' <summary>
     ''' The thread can be started only once, so a second call to CheckChange throws.
     ''' </summary>
@@ -18,7 +18,7 @@ Public Class DateChange
         While True
             ' Polls once a second and raises the new date as "yyyy-MMM-dd". The loop ends only
             ' through StopChecking.
-            If SysDate <> Format(Date.Today, "yyyy-MMM-dd") Then
+            If SysDate <> Date.Today Then
                 SysDate = Date.Today
                 RaiseEvent SystemDateChange(Format(SysDate, "yyyy-MMM-dd"))
             End If
