@@ -464,6 +464,7 @@ Public Class lwWrapper
         Set(ByVal value As Boolean)
             ' Only the full screen, close and separator items are toggled. Device Info stays
             ' visible.
+            _ShowContextMenu = value
             If value = False Then
                 CloseStreamToolStripMenuItem.Visible = False
                 FullScreenToolStripMenuItem1.Visible = False
@@ -981,14 +982,10 @@ Lwa:
 
 
 
-    ''' <summary>
-    ''' The arguments are packed as "status|type" for the worker thread. For example, (True,
-    ''' "Manual") becomes "True|Manual". A type containing "|" is cut at the first bar.
-    ''' </summary>
     Public Sub RecordingStatus(ByVal RecordingStatus As Boolean, ByVal RecordingType As String)
         Try
-            Dim objthread As New Thread(AddressOf subRecordingStatus)
-            objthread.Start(RecordingStatus & "|" & RecordingType)
+            ' Queued to the UI thread's message loop, so updates are applied in call order.
+            Me.BeginInvoke(New delegateRecordingStatus(AddressOf subRecordingStatus1), New Object() {RecordingStatus, RecordingType})
         Catch ex As Exception
 
         End Try
