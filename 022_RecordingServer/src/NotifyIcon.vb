@@ -1296,12 +1296,15 @@ Public Class NotifyIcon
                         Dim cmd1 As OleDbCommand = New OleDbCommand("update StoragePath set isEnabled=1 where srno=?", connectionObj)
                         cmd1.Parameters.AddWithValue("@srno", dtab2.Rows(i)("srno"))
                         cmd1.ExecuteNonQuery()
+                        cDrive = dtab2.Rows(i)("Path")
+                        tmrRecordingSpaceChecking.Enabled = True
                         GoTo 99
                     End If
                 Next
                 ' g is not changed in this method. So when no other row's drive is present, the
-                ' method returns here and the space timer stays disabled.
+                ' method returns here with the space timer enabled again.
                 If g = 0 Then
+                    tmrRecordingSpaceChecking.Enabled = True
                     Return
                 End If
             End If
@@ -1348,8 +1351,8 @@ Public Class NotifyIcon
                                     ' Collection.Add throws on a duplicate key when two files
                                     ' share a timestamp. ccCol maps the same key to the file's
                                     ' full path, so a sorted key leads back to its file.
-                                    FileCollection.Add(fi.LastWriteTime.ToString("dd/MM/yyyy") & fi.LastWriteTime.ToString("H:mm:ss") & "|" & ctr)
-                                    ccCol.Add(fi.FullName.ToString, fi.LastWriteTime.ToString("dd/MM/yyyy") & fi.LastWriteTime.ToString("H:mm:ss") + "|" + CType(ctr, String))
+                                    FileCollection.Add(fi.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") & "|" & ctr)
+                                    ccCol.Add(fi.FullName.ToString, fi.LastWriteTime.ToString("yyyy/MM/dd HH:mm:ss") + "|" + CType(ctr, String))
                                     ctr = ctr + 1
 
                                 End If
@@ -1395,24 +1398,25 @@ Public Class NotifyIcon
                     ' low.
                     If dtabcheck.Rows(0)("Overwrite") = True Then
                         For Each fi As FileInfo In file1
-                            singleFileSize += fi.Length / 1024 / 1024
                             ' The extension test is case-sensitive, so only lower-case ".jpg" and
                             ' ".bmp" files are kept. Files with any other extension are deleted in
                             ' the order set by CompareFileInfo.
                             If Path.GetExtension(fi.FullName.ToString()) <> ".jpg" And Path.GetExtension(fi.FullName.ToString()) <> ".bmp" Then
                                 Try
                                     If System.IO.File.Exists(fi.FullName.ToString()) Then
+                                        Dim deletedsize As Double = fi.Length / 1024 / 1024
                                         IO.File.Delete(fi.FullName.ToString)
+                                        singleFileSize += deletedsize
                                         System.IO.File.AppendAllText(Application.StartupPath + "/DeleteFilesLogScheduler.txt", Now & " : " & fi.FullName.ToString & vbNewLine)
                                     End If
                                 Catch ex As Exception
                                 End Try
                             End If
-                            ' Deleting stops once the running total reaches releasespace of the
-                            ' StoragePath row at index count. For example, with releasespace 1024
-                            ' and files of 300 MB each, it stops after the fourth file at 1200 MB.
-                            ' The total also counts the size of each skipped image file.
-                            If singleFileSize >= dtab9.Rows(count)("releasespace") Then
+                            ' Deleting stops once the deleted files reach releasespace of the StoragePath
+                            ' row of the drive being cleared. For example, with releasespace 1024 and files
+                            ' of 300 MB each, it stops after the fourth file at 1200 MB. Skipped image files
+                            ' and files that could not be deleted do not count.
+                            If singleFileSize >= dtab1.Rows(0)("releasespace") Then
                                 GoTo lab4
                             End If
                         Next
@@ -1506,7 +1510,7 @@ lab2:
         Dim tap As String = rpath
         Dim flagdrive As Integer = 0
         For i As Integer = 0 To My.Computer.FileSystem.Drives.Count - 1
-            If tap.Contains(My.Computer.FileSystem.Drives(i).Name) Then
+            If tap.ToUpper().Contains(My.Computer.FileSystem.Drives(i).Name.ToUpper()) Then
                 flagdrive = 1
                 Exit For
             End If
