@@ -8,6 +8,7 @@ Module StartUpMain
 
     Public ParaAplPath As String = Application.StartupPath & "\Config\"
     Public connectionObj As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0.;Data Source=" & ParaAplPath & "Para.apl;Jet OLEDB:Database Password=<database-password>")
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
     Public ClanguageCol As New Collection
     Public chkLanguageDB As Boolean = False
     Public LogFileName As String
@@ -323,8 +324,12 @@ Module StartUpMain
                         st.Close()
                         st = Nothing
                         Dim bmp1 As Bitmap = CType(Bitmap.FromFile("Title.ico"), Bitmap)
-                        frm.Icon = System.Drawing.Icon.FromHandle(bmp1.GetHicon())
+                        Dim hIconTitle As IntPtr = bmp1.GetHicon()
+                        Dim iconTitle As Icon = System.Drawing.Icon.FromHandle(hIconTitle)
+                        frm.Icon = CType(iconTitle.Clone(), Icon)
+                        iconTitle.Dispose()
                         bmp1.Dispose()
+                        DestroyIcon(hIconTitle)
                     Catch ex As Exception
                     End Try
                 End If

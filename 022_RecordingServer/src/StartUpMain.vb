@@ -15,6 +15,7 @@ Module StartUpMain
 	Dim th2 As Thread
 	Dim UserName, Passcode, Ip, port As String
 	Dim connectionObj As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0.;Data Source=" & Application.StartupPath & "\Config\Para.apl;Jet OLEDB:Database Password=<database-password>")
+	Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 	Private Declare Function GetShortPathName _
 	 Lib "kernel32" _
 	 Alias "GetShortPathNameA" _
@@ -826,8 +827,12 @@ Module StartUpMain
                         st.Close()
                         st = Nothing
                         Dim bmp1 As Bitmap = CType(Bitmap.FromFile("Title.ico"), Bitmap)
-                        frm.Icon = System.Drawing.Icon.FromHandle(bmp1.GetHicon())
+                        Dim hIconTitle As IntPtr = bmp1.GetHicon()
+                        Dim iconTitle As Icon = System.Drawing.Icon.FromHandle(hIconTitle)
+                        frm.Icon = CType(iconTitle.Clone(), Icon)
+                        iconTitle.Dispose()
                         bmp1.Dispose()
+                        DestroyIcon(hIconTitle)
                     Catch ex As Exception
                     End Try
                 End If
