@@ -525,12 +525,12 @@ Module StartUpMain
     End Sub
     Private Sub comm_CameraReachable(ByVal data As String) Handles comm.CameraReachable
         Try
-            Dim model As String = data.Split("|").GetValue(0)
-            Dim devicename As String = data.Split("|").GetValue(1)
+            Dim IP As String = data.Split("|").GetValue(0)
+            Dim Port As String = data.Split("|").GetValue(1)
             Dim UserName As String = data.Split("|").GetValue(2)
-            Dim IP As String = data.Split("|").GetValue(3)
-            Dim port As String = data.Split("|").GetValue(6)
-            Dim Password As String = data.Split("|").GetValue(7)
+            Dim Passcode As String = data.Split("|").GetValue(3)
+            Dim DeviceName As String = data.Split("|").GetValue(6)
+            Dim DeviceModel As String = data.Split("|").GetValue(7)
             Dim stream As String = data.Split("|").GetValue(8)
             Dim Channel As String = data.Split("|").GetValue(9)
             Dim sEndTime As String = data.Split("|").GetValue(10)
@@ -547,9 +547,9 @@ Module StartUpMain
                         Dim dtNow As Date = Date.Now
                         Dim Abbrev As DateTimeFormatInfo = (New CultureInfo("en-US")).DateTimeFormat
 
-                        Dim strQuery1 As String = "select FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from hsday h,schedules s,deviceconfig d where h.dateT=#" & Now().Day & "/" & Abbrev.GetMonthName(Now().Month) & "/" & Now().Year & "# and s.Days='Holiday' and h.DayType='Oth' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(Now(), 'HH:mm') and s.DeviceId=d.DeviceID and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(port, "'", "''") & "';"
-                        Dim strQuery As String = strQuery1 & "|select FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from hsday h,schedules s,deviceconfig d   where h.dateT=#" & Now().Day & "/" & Abbrev.GetMonthName(Now().Month) & "/" & Now().Year & "# and s.Days='Holiday' and h.DayType='Hol' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(now(), 'HH:mm') and s.DeviceId=d.DeviceId and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(port, "'", "''") & "';"
-                        strQuery = strQuery & "|select distinct FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from schedules s,deviceconfig d where s.Days='" & dtNow.ToString("ddd", Abbrev) & "' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(Now(), 'HH:mm') and s.DeviceId=d.DeviceID and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(port, "'", "''") & "';"
+                        Dim strQuery1 As String = "select FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from hsday h,schedules s,deviceconfig d where h.dateT=#" & Now().Day & "/" & Abbrev.GetMonthName(Now().Month) & "/" & Now().Year & "# and s.Days='Holiday' and h.DayType='Oth' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(Now(), 'HH:mm') and s.DeviceId=d.DeviceID and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(DeviceName, "'", "''") & "';"
+                        Dim strQuery As String = strQuery1 & "|select FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from hsday h,schedules s,deviceconfig d   where h.dateT=#" & Now().Day & "/" & Abbrev.GetMonthName(Now().Month) & "/" & Now().Year & "# and s.Days='Holiday' and h.DayType='Hol' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(now(), 'HH:mm') and s.DeviceId=d.DeviceId and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(DeviceName, "'", "''") & "';"
+                        strQuery = strQuery & "|select distinct FORMAT(s.StartTime, 'HH:mm') as StartTime,FORMAT(s.EndTime, 'HH:mm') as EndTime,s.ActionRec,d.IP,d.Port,d.UserName,d.Passcode,s.Channel,s.Stream,d.DeviceName,d.DeviceModel,d.useddns,d.ddns from schedules s,deviceconfig d where s.Days='" & dtNow.ToString("ddd", Abbrev) & "' and FORMAT(s.EndTime, 'HH:mm')>FORMAT(Now(), 'HH:mm') and s.DeviceId=d.DeviceID and ActionRec='Recording' and Base in ('Normal','Normal-Event') and ScheduleEnabled=True and d.DeviceName='" & Replace(DeviceName, "'", "''") & "';"
                         Dim qryList() As String = strQuery.Split("|")
                         Dim dt As New DataTable
 
@@ -575,7 +575,7 @@ Module StartUpMain
                             End Try
                             If dt.Rows.Count <> 0 Then
                                 If counter = 1 Then
-                                    frm1.RecordFunction(model, UserName, IP, stream, Channel, sEndTime, port, devicename, Password, FromAEScheduler, SessionID, longPathName, bMultiCastEnable, "Schedule")
+                                    frm1.RecordFunction(IP, UserName, Passcode, stream, Channel, sEndTime, DeviceName, Port, DeviceModel, FromAEScheduler, SessionID, longPathName, bMultiCastEnable, "Schedule")
                                     If QCounter = 0 Or QCounter = 1 Then
                                         counter = 2
                                     End If
@@ -585,7 +585,7 @@ Module StartUpMain
                         Next
                         If RecordingType = "Schedule" Then
                         Else
-                            frm1.RecordFunction(model, UserName, IP, stream, Channel, sEndTime, port, devicename, Password, FromAEScheduler, SessionID, longPathName, bMultiCastEnable, RecordingType)
+                            frm1.RecordFunction(IP, UserName, Passcode, stream, Channel, sEndTime, DeviceName, Port, DeviceModel, FromAEScheduler, SessionID, longPathName, bMultiCastEnable, RecordingType)
                         End If
 
                     Catch ex As Exception
