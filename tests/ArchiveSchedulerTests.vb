@@ -288,6 +288,22 @@ Public Class ArchiveSchedulerTests
         Assert.False(StartUpField("ifInProgress"))
     End Sub
 
+    ' Shown lists ArchiveLog again: tasks no longer in it leave both lists and the tab titles' counts.
+    <Fact>
+    Public Sub ShownListsOnlyTheTasksInArchiveLog()
+        fx.AddDevice("ArchGoneFromLog", "nodisk")
+        Assert.True(fx.Outcome("ArchGoneFromLog")("FailedTask"))
+        fx.Exec("Delete From ArchiveLog")
+        Dim titles As String = fx.OnUi(Function()
+                                           fx.Progress().GetType().GetMethod("RetrieveArchiveLog").Invoke(fx.Progress(), Nothing)
+                                           Dim pages As TabControl = fx.Control("sstTask")
+                                           Return pages.TabPages(0).Text & "|" & pages.TabPages(1).Text
+                                       End Function)
+        Assert.Empty(fx.Rows("lvuFailure"))
+        Assert.Empty(fx.Rows("lvuQueued"))
+        Assert.DoesNotContain("(", titles)
+    End Sub
+
     <Fact>
     Public Sub StartArchivingRunsAFailedTaskAgain()
         Dim port As Integer = fx.AddDevice("ArchRetry", "nodisk")

@@ -69,7 +69,7 @@ Public Class RecorderTests
         Return True
     End Function
 
-    ' (a) and (b): an EVS200A is an ElneTec2 encoder recording per channel; channel 1 goes to
+    ' An EVS200A is an ElneTec2 encoder recording per channel; channel 1 goes to
     ' Schedule\Channel2 under the enabled storage path, in a folder named after the device ("$" in
     ' the argument is a space). xz.ef in the install folder stops it and ends the program.
     <Fact>
@@ -82,7 +82,7 @@ Public Class RecorderTests
         Assert.True(recorder.WaitForExit(60000), "still running after xz.ef")
     End Sub
 
-    ' (a) The EVS410 is the ElneTec3 model: recorded by the ElneTec3 wrapper, per channel.
+    ' The EVS410 is the ElneTec3 model: recorded by the ElneTec3 wrapper, per channel.
     <Fact>
     Public Sub ElneTec3RecordsPerChannel()
         StartRecorder(Arg(0, 2, "23:59", "Encoder", "EVS410"))
@@ -90,7 +90,7 @@ Public Class RecorderTests
         Assert.True(WaitFor(Function() Recordings(folder).Any(Function(f) New FileInfo(f).Length > 0), 40), "no recording in " & folder)
     End Sub
 
-    ' (b) A schedule of today still running makes the Recorder watch the end time it was started
+    ' A schedule of today still running makes the Recorder watch the end time it was started
     ' with; once that is reached it stops and ends.
     <Fact>
     Public Sub StopsAtScheduleEndTime()
@@ -99,20 +99,22 @@ Public Class RecorderTests
         Assert.True(recorder.WaitForExit(60000), "still running after its end time")
     End Sub
 
-    ' (c) When the enabled path has no room, Timer3 enables the first path with room and records
-    ' there.
-    <Fact>
-    Public Sub DiskFullSwitchesToStoragePathWithRoom()
+    ' When the enabled path has no room, Timer3 enables the first path with room and records
+    ' there, an EVS410 still per channel.
+    <Theory>
+    <InlineData("EAN900", 0, "")>
+    <InlineData("EVS410", 2, "Channel3")>
+    Public Sub DiskFullSwitchesToStoragePathWithRoom(ByVal model As String, ByVal channel As Integer, ByVal channelFolder As String)
         Sql("update StoragePath set minspace = 100000000")
         Sql("insert into StoragePath (srno, Path, isEnabled, minspace, releasespace) values (2, @p0, 0, 0, 1)", store2)
-        StartRecorder(Arg(0, 0, "23:59", "Cam", "EAN900"))
-        Dim folder As String = Path.Combine(store2, "Dordalia", "Cam", "Schedule")
+        StartRecorder(Arg(0, channel, "23:59", "Cam", model))
+        Dim folder As String = Path.Combine(store2, "Dordalia", "Cam", "Schedule", channelFolder)
         Assert.True(WaitFor(Function() Recordings(folder).Any(), 60), "no recording in " & folder)
         Assert.Equal(2, CInt(Sql("select srno from StoragePath where isEnabled = 1")))
         Assert.Equal(1L, CLng(Sql("select count(*) from StoragePath where isEnabled = 1")))
     End Sub
 
-    ' (c) When no path has room and Overwritefiles allows it, Timer3 deletes the oldest recordings
+    ' When no path has room and Overwritefiles allows it, Timer3 deletes the oldest recordings
     ' until the release space is free, logs each deletion, and records again.
     <Fact>
     Public Sub DiskFullWithoutRoomDeletesOldestRecordings()
@@ -131,7 +133,17 @@ Public Class RecorderTests
         Assert.True(WaitFor(Function() Recordings(folder).Count() >= 2, 20), "not recording again")
     End Sub
 
-    ' (d) Without its argument, or with one short of fields, the program ends without recording.
+    ' A check that fails once recording is stopped (here: no Overwritefiles row) records again.
+    <Fact>
+    Public Sub DiskFullCheckThatFailsRecordsAgain()
+        Sql("update StoragePath set minspace = 100000000")
+        Sql("delete from Overwritefiles")
+        StartRecorder(Arg(0, 0, "23:59", "Cam", "EAN900"))
+        Dim folder As String = Path.Combine(store1, "Dordalia", "Cam", "Schedule")
+        Assert.True(WaitFor(Function() Recordings(folder).Count() >= 2, 60), "not recording again")
+    End Sub
+
+    ' Without its argument, or with one short of fields, the program ends without recording.
     <Theory>
     <InlineData(Nothing)>
     <InlineData("Recording|127.0.0.1|admin|1234|0")>

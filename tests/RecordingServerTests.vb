@@ -151,7 +151,7 @@ Public Class RecordingServerTests
         Return found
     End Function
 
-    ' Job 1: the start. A second instance ends at once; the stop marker goes, the client program
+    ' The start. A second instance ends at once; the stop marker goes, the client program
     ' hears "Start", the IPC service answers, the watchdog is started.
     <Fact>
     Public Sub StartRunsOneInstanceTellsTheClientAndStartsTheWatchdog()
@@ -174,7 +174,7 @@ Public Class RecordingServerTests
         Assert.False(server.HasExited)
     End Sub
 
-    ' Job 2: a LightWeightOcx camera and a DVR channel record from their schedule's start to its
+    ' A LightWeightOcx camera and a DVR channel record from their schedule's start to its
     ' end, one .evf with its frame-rate file each, under the enabled storage path.
     <Fact>
     Public Sub ScheduleRecordsLightWeightOcxDevicesUntilItsEnd()
@@ -202,7 +202,7 @@ Public Class RecordingServerTests
         Assert.Equal(length, New FileInfo(evf).Length)
     End Sub
 
-    ' Job 3: an ElneTec camera is recorded by Recorder.exe, started with its Recording|... argument.
+    ' An ElneTec camera is recorded by Recorder.exe, started with its Recording|... argument.
     <Fact>
     Public Sub ScheduleStartsRecorderForElneTecDevices()
         Schedule(3, Today, "00:00", "23:59", 0)
@@ -212,7 +212,7 @@ Public Class RecordingServerTests
         Assert.Single(recorder)
     End Sub
 
-    ' Job 4: a device that does not answer is retried until it does; a recording whose connection
+    ' A device that does not answer is retried until it does; a recording whose connection
     ' is lost is noted, reported and resumed when the device answers again.
     <Fact>
     Public Sub UnreachableAndLostDevicesAreRetriedUntilTheyAnswer()
@@ -239,7 +239,7 @@ Public Class RecordingServerTests
         Assert.Equal(2, Recordings(camera).Length)
     End Sub
 
-    ' Job 5: the tray menu's Stop and the log viewer (the day's log, another date, search, refresh).
+    ' The tray menu's Stop and the log viewer (the day's log, another date, search, refresh).
     <Fact>
     Public Sub TrayStopAndLogViewer()
         Dim marker As String = Path.Combine(Application.StartupPath, "xz.ef")
@@ -282,6 +282,9 @@ Public Class RecordingServerTests
             Assert.Equal(File.ReadAllText(oldLog), text.Text)
 
             Member(Of ToolStripButton)(viewer, "tsBtnSearch").PerformClick()
+            Member(Of ToolStripTextBox)(viewer, "tsTxtSearch").Text = "first"
+            Member(Of ToolStripButton)(viewer, "tsBtnSearchNext").PerformClick()
+            Assert.Equal(0, text.SelectionStart)
             Member(Of ToolStripTextBox)(viewer, "tsTxtSearch").Text = "camera"
             Member(Of ToolStripButton)(viewer, "tsBtnSearchNext").PerformClick()
             Assert.Equal(text.Text.IndexOf("camera"), text.SelectionStart)
@@ -308,7 +311,7 @@ Public Class RecordingServerTests
         End While
     End Sub
 
-    ' Job 6: the client program's calls: a manual recording started and stopped, statuses asked,
+    ' The client program's calls: a manual recording started and stopped, statuses asked,
     ' a schedule change, a recording path change, the server stopped, and the watchdog's "Stop".
     <Fact>
     Public Sub IpcCallsAreServedAndAnswered()
@@ -359,7 +362,7 @@ Public Class RecordingServerTests
         Assert.Contains("Recording server stopped by Watch dog", LogText("Log"))
     End Sub
 
-    ' Job 7: the enabled storage path has less room than its minspace: recording moves to the next
+    ' The enabled storage path has less room than its minspace: recording moves to the next
     ' path with room.
     <Fact>
     Public Sub LowSpaceSwitchesRecordingToTheNextStoragePath()
@@ -376,12 +379,13 @@ Public Class RecordingServerTests
     ' recordings go, until releasespace is freed.
     <Fact>
     Public Sub FullDiskWithOverwriteDeletesTheOldestRecording()
-        Sql("update StoragePath set minspace=100000000, releasespace=0; update Overwritefiles set Overwrite=1")
+        Sql("update StoragePath set minspace=100000000, releasespace=1; update Overwritefiles set Overwrite=1")
         Dim old As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Old", "Schedule", "Recordings")
         Directory.CreateDirectory(old)
-        For Each age As Integer In {3, 2}
-            File.WriteAllText(Path.Combine(old, age & ".evf"), "frames")
-            File.SetLastWriteTime(Path.Combine(old, age & ".evf"), Now.AddYears(-age))
+        ' A snapshot is kept and frees nothing, so the oldest recording still goes.
+        For Each name As String In {"4.jpg", "3.evf", "2.evf"}
+            File.WriteAllBytes(Path.Combine(old, name), New Byte(1048575) {})
+            File.SetLastWriteTime(Path.Combine(old, name), Now.AddYears(-Val(name)))
         Next
         Schedule(2, Today, "00:00", "23:59", 0)
         StartServer()
@@ -391,9 +395,10 @@ Public Class RecordingServerTests
         Assert.Contains(Path.Combine(old, "3.evf"), File.ReadAllText(deleteLog))
         Assert.False(File.Exists(Path.Combine(old, "3.evf")))
         Assert.True(File.Exists(Path.Combine(old, "2.evf")))
+        Assert.True(File.Exists(Path.Combine(old, "4.jpg")))
     End Sub
 
-    ' Job 8: at midnight the next day's schedules are loaded.
+    ' At midnight the next day's schedules are loaded.
     <Fact>
     Public Sub DateChangeLoadsTheNewDaysSchedules()
         Schedule(2, Today.AddDays(1), "00:00", "23:59", 0)
@@ -405,7 +410,7 @@ Public Class RecordingServerTests
         Assert.StartsWith(Today.AddDays(1).ToString("yyyyMMdd"), Path.GetFileName(Recordings(camera)(0)))
     End Sub
 
-    ' Job 8: a device reached through its DDNS name is resolved by frmResolveHost (the device server
+    ' A device reached through its DDNS name is resolved by frmResolveHost (the device server
     ' stands in for the DDNS service as the HTTP proxy) and recorded at the address it resolves to.
     <Fact>
     Public Sub DdnsDeviceIsRecordedAtItsResolvedAddress()
@@ -416,6 +421,19 @@ Public Class RecordingServerTests
         Dim camera As String = Path.Combine(Store("Storage"), "Record", "Recordings", "Camera1", "Schedule", "Recordings")
         WaitUntil(Function() Recordings(camera).Length > 0, 30)
         Assert.Single(Recordings(camera))
+    End Sub
+
+    ' A password with a "/" does not end the server when its DDNS name is looked up; the device then
+    ' refuses the password and is retried.
+    <Fact>
+    Public Sub DdnsDeviceWithASlashInItsPasswordDoesNotEndTheServer()
+        Sql("update DeviceConfig set IP='', Port=0, UseDDNS=1, DDNS='camera1', Passcode='pa/ss' where DeviceName='Camera1'")
+        Schedule(2, Today, "00:00", "23:59", 0)
+        proxy = "http://127.0.0.1:" & DevicePort
+        StartServer()
+        WaitUntil(Function() LogText("ErrorLog").Contains("GetDeviceStatus"), 30)
+        Assert.Contains("GetDeviceStatus", LogText("ErrorLog"))
+        Assert.False(server.HasExited)
     End Sub
 
     ''' <summary>A Function of one of 022's modules (Friend to the tests), called.</summary>
@@ -438,11 +456,12 @@ Public Class RecordingServerTests
     End Sub
 
     ' Model list entries and device answers are read with getACKValueOf: the first element's
-    ' text, "err" when the element is not closed.
+    ' text, "err" when the element is not closed or not opened.
     <Fact>
     Public Sub AckValueIsTheFirstElementsText()
         Assert.Equal("EAN3200", ModuleMember("Common", "getACKValueOf", "<Device><Model>EAN3200</Model><Model>X</Model></Device>", "Model"))
         Assert.Equal("", ModuleMember("Common", "getACKValueOf", "<Model></Model>", "Model"))
         Assert.Equal("err", ModuleMember("Common", "getACKValueOf", "<Model>EAN3200", "Model"))
+        Assert.Equal("err", ModuleMember("Common", "getACKValueOf", "EAN3200</Model>", "Model"))
     End Sub
 End Class
