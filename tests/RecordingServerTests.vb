@@ -160,6 +160,8 @@ Public Class RecordingServerTests
         StartServer()
         Assert.True(Heard("RunStatus(""Start"", ""RecordingServer"")"))
         Assert.Contains("Recording server started.", LogText("Log"))
+        ' The marker goes just after "Start" is sent.
+        WaitUntil(Function() Not File.Exists(Path.Combine(install, "xz.ef")), 10)
         Assert.False(File.Exists(Path.Combine(install, "xz.ef")))
         WaitUntil(Function() ProcessesRunning("PVWatchDog.exe").Count > 0, 20)
         Assert.NotEmpty(ProcessesRunning("PVWatchDog.exe"))
@@ -317,6 +319,15 @@ Public Class RecordingServerTests
     Public Sub IpcCallsAreServedAndAnswered()
         StartServer()
         Dim rs As ICommunicationService = Client()
+        ' The IPC service is published just after "Start" is sent: asked until it answers.
+        WaitUntil(Function()
+                      Try
+                          rs.RequestForRecordingServerStatus()
+                          Return True
+                      Catch ex As Runtime.Remoting.RemotingException
+                          Return False
+                      End Try
+                  End Function, 10)
         Dim manual As String = Path.Combine(Store("Storage"), "Record", "Recordings", "DVR1", "Manual", "CH_3", "Recordings")
         rs.SendRecordingCommandforStartStop("DVR1", "DVR", "127.0.0.1", DevicePort.ToString(), "admin", "1234", "ELR4D", 0, "Manual", True, "2")
         WaitUntil(Function() Recordings(manual).Length > 0, 20)
