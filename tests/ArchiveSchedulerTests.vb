@@ -34,7 +34,7 @@ Public Class ArchiveSchedulerFixture
         Exec("Delete From ArchiveLog")
         Exec("Update StoragePath Set Path=?", Path.Combine(Dir, "Storage"))
 
-        For i As Integer = 0 To 9
+        For i As Integer = 0 To 19
             listener.Prefixes.Add("http://127.0.0.1:" & (BasePort + i) & "/")
         Next
         listener.Start()
@@ -96,6 +96,8 @@ Public Class ArchiveSchedulerFixture
                 body = Text.Encoding.ASCII.GetBytes("<DiskInfo><Disk><Status>" & If(mode = "nodisk", 0, 1) & "</Status></Disk></DiskInfo>")
             Case "/Archive.cgi", "/cgi-bin/Archive.cgi"
                 body = Text.Encoding.ASCII.GetBytes("<Archive><Size>" & If(mode = "nodata", 0, 2048) & "</Size></Archive>")
+            Case "/cgi-bin/DateTime.xml"
+                body = Text.Encoding.ASCII.GetBytes("<DateTime><timeZone>GMT+01:00</timeZone></DateTime>")
             Case "/Device/Frame"
                 If mode <> "loss" Then body = Text.Encoding.ASCII.GetBytes("frame of channel " & ctx.Request.QueryString("channel"))
         End Select
@@ -155,11 +157,11 @@ Public Class ArchiveSchedulerFixture
     ''' A device on a port of its own in the mode given, with a schedule of today from 00:00 to
     ''' 00:05 (due, so queued as soon as the schedules are loaded).
     ''' </summary>
-    Public Function AddDevice(ByVal name As String, ByVal mode As String, Optional ByVal load As Boolean = True) As Integer
+    Public Function AddDevice(ByVal name As String, ByVal mode As String, Optional ByVal load As Boolean = True, Optional ByVal model As String = "ELR4D") As Integer
         Dim id As Integer = Interlocked.Increment(nextDevice)
         Dim port As Integer = BasePort + id - 100
         If mode = "unreachable" Then port = 1 Else Modes(port) = mode
-        Exec("Insert Into DeviceConfig (DeviceID, DeviceName, DeviceModel, DeviceType, IP, Port, UserName, Passcode, AllowArchive) Values (?, ?, 'ELR4D', 'DVR', '127.0.0.1', ?, 'admin', '1234', True)", id, name, port)
+        Exec("Insert Into DeviceConfig (DeviceID, DeviceName, DeviceModel, DeviceType, IP, Port, UserName, Passcode, AllowArchive) Values (?, ?, ?, 'DVR', '127.0.0.1', ?, 'admin', '1234', True)", id, name, model, port)
         Exec("Insert Into ArchiveSchedule (DeviceID, Days, StartTime, EndTime, Channel, MaskValue, VideoType, ScheduleEnabled) Values (?, ?, '00:00', '00:05', '1', '1,2|3', 'Main Stream', True)", id, Today.ToString("ddd", New CultureInfo("en-US")))
         If load Then LoadSchedules()
         Return port
@@ -253,6 +255,9 @@ Public Class ArchiveSchedulerTests
         Assert.Equal(CLng((Today - New Date(1970, 1, 1)).TotalSeconds).ToString(), rw("xUTCStartTime"))
         Assert.Equal(CLng((Today.AddMinutes(5) - New Date(1970, 1, 1)).TotalSeconds).ToString(), rw("xUTCEndTime"))
         Assert.Contains(fx.Rows("lvuCompleted"), Function(r) r.StartsWith("ArchOk|") AndAlso r.EndsWith("|1,2"))
+        ' A Paragon960 DVR is asked in its own UTC: its zone, GMT+01:00, is taken off.
+        fx.AddDevice("Arch960", "ok", True, "EPHD-08")
+        Assert.Equal(CLng((Today - New Date(1970, 1, 1)).TotalSeconds - 3600).ToString(), fx.Outcome("Arch960")("xUTCStartTime"))
 
         ' Loading the schedules again does not queue the archived period a second time.
         fx.LoadSchedules()

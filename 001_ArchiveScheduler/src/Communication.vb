@@ -210,16 +210,16 @@ Public Class Communication
             Dim seconds1 As TimeSpan = dEndTime - BaseTime
             dbEndTime = Convert.ToInt64(seconds1.TotalSeconds)
 
-            If General.col960Series.Contains(Str(7)) Then
+            If General.col960Series.Contains(CStr(rw("DeviceModel"))) Then
                 Dim sTimeZone As String
                 Dim sZoneTag As String
                 Dim requestPost1 As Net.WebRequest
                 ' Any failure in this block is swallowed, and the times computed above are kept.
                 Try
                     sTimeZone = ""
-                    Dim credential As New NetworkCredential(Str(2), Str(3))
+                    Dim credential As New NetworkCredential(CStr(rw("UserName")), CStr(rw("Passcode")))
                     Dim txtEncoding As New ASCIIEncoding()
-                    requestPost1 = WebRequest.Create("http://" & Uri.EscapeDataString(Str(2)) & ":" & Uri.EscapeDataString(Str(3)) & "@" & Str(0) & ":" & Str(1) & "/cgi-bin/DateTime.xml?x=" & Replace(Rnd(), ".", ""))
+                    requestPost1 = WebRequest.Create("http://" & Uri.EscapeDataString(CStr(rw("UserName"))) & ":" & Uri.EscapeDataString(CStr(rw("Passcode"))) & "@" & rw("IP") & ":" & rw("Port") & "/cgi-bin/DateTime.xml?x=" & Replace(Rnd(), ".", ""))
 
                     With requestPost1
 
@@ -236,12 +236,12 @@ Public Class Communication
                         sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone")
                         If InStr(sZoneTag, "+") > 0 Then
                             sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone").Remove(0, 4)
-                            dbStartTime = CLng(Str(5)) - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
-                            dbEndTime = CLng(Str(6)) - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
+                            dbStartTime = dbStartTime - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
+                            dbEndTime = dbEndTime - CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                         ElseIf InStr(sZoneTag, "-") > 0 Then
                             sZoneTag = Common.getACKValueOf(sTimeZone, "timeZone").Remove(0, 4)
-                            dbStartTime = CLng(Str(5)) + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
-                            dbEndTime = CLng(Str(6)) + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
+                            dbStartTime = dbStartTime + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
+                            dbEndTime = dbEndTime + CLng(DateTime.Parse(sZoneTag).TimeOfDay.TotalSeconds)
                         End If
                     End With
                 Catch ex As Exception
