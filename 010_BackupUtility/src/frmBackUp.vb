@@ -1002,8 +1002,8 @@ l_MatrixAnswer:
                         End Try
                     End If
                     If ConfirmationAnswer = CheckCollection("Overwrite Current Record") Or ConfirmationAnswer = CheckCollection("Overwrite All Records") Then
-                        ' In the SET list the two key columns get literal values (the remapped
-                        ' IDs). Every other column gets a parameter.
+                        ' Every column of the SET list gets a parameter. The two key columns hold
+                        ' the remapped IDs, and the WHERE list binds to the same two.
                         sFilter = " Where FloatingMatrixID=@FloatingMatrixID And UserID=@UserID"
                         strUpdValues = ""
                         strUpdValues = ""
@@ -1019,13 +1019,7 @@ l_MatrixAnswer:
                                     rwTempDest(0).Item(cl.ColumnName) = drFrom.Item(cl.ColumnName)
                                 End If
                             End If
-                            If cl.ColumnName = "FloatingMatrixId" Then
-                                strUpdID = strUpdID & cl.ColumnName & "=" & lFloatMatrixID & ","
-                            ElseIf cl.ColumnName = "UserId" Then
-                                strUpdID = strUpdID & cl.ColumnName & "=" & l_userid & ","
-                            Else
-                                strUpdID = strUpdID & cl.ColumnName & "=@" & cl.ColumnName & ","
-                            End If
+                            strUpdID = strUpdID & cl.ColumnName & "=@" & cl.ColumnName & ","
                             strParam = strParam & cl.DataType.ToString & ","
                             strUpdValues = strUpdValues & "@" & cl.ColumnName & ","
                             strUpdFields = strUpdFields & cl.ColumnName & ","
@@ -1121,7 +1115,7 @@ l_PageAnswer:
 
                             For Each cl As DataColumn In dtTempSrc.Columns
                                 If rwTempDest.Length <> 0 Then
-                                    rwTempDest(0).Item(cl.ColumnName) = drFrom.Item(cl.ColumnName)
+                                    rwTempDest(0).Item(cl.ColumnName) = If(cl.ColumnName = "UserID", l_userid, drFrom.Item(cl.ColumnName))
                                 End If
                                 strUpdID = strUpdID & cl.ColumnName & "=@" & cl.ColumnName & ","
                                 strParam = strParam & cl.DataType.ToString & ","
@@ -1544,11 +1538,12 @@ l_PageAnswer:
 
                 ' toAdapter sends every Added row through InsertCommand and every Modified row
                 ' through UpdateCommand. Because ContinueUpdateOnError is set, a row the database
-                ' rejects gets a RowError and the rest of the table continues. AcceptChanges then
-                ' marks all rows as unchanged, rejected ones included, so they are not sent again.
+                ' rejects gets a RowError and the rest of the table continues. The first such error
+                ' then ends the import as failed.
                 If (dtTempDest.GetChanges IsNot Nothing) Then
                     toAdapter.ContinueUpdateOnError = True
                     toAdapter.Update(dsTo.Tables(dtTempSrc.TableName))
+                    If dtTempDest.HasErrors Then Throw New Exception(dtTempDest.GetErrors()(0).RowError)
                     dtTempDest.AcceptChanges()
                 End If
             End If
@@ -1625,24 +1620,24 @@ l_Break:
 
             For Each fr_row As DataRow In fromDT.Rows
                 strSql = "Insert Into PageMaster ("
+                toCommand = New OleDbCommand("", cnTo)
                 For Each tempFromCol As DataColumn In fromDT.Columns
                     strSql = strSql & tempFromCol.ColumnName & ", "
-                    ' Values are written as literal SQL. Int32 and Boolean values go in unquoted
-                    ' ("True" and "False" are valid Jet literals), and strings are quoted with
-                    ' apostrophes doubled. For example a row (1, "Lobby's") becomes Values (1,
-                    ' 'Lobby''s').
+                    ' Values are passed as parameters, one "?" each, so a null value goes in as
+                    ' Null. For example a row (1, "Lobby's") becomes Values (?, ?).
                     If tempFromCol.DataType.Name = "Int32" Or _
                     tempFromCol.DataType.Name = "Boolean" Then
                         If tempFromCol.ColumnName = "FloatingMatrixId" Then
-                            strFncValues = strFncValues & FromRw("FloatingMatrixID")
+                            toCommand.Parameters.AddWithValue("?", FromRw("FloatingMatrixID"))
                         ElseIf tempFromCol.ColumnName = "UserID" Then
-                            strFncValues = strFncValues & NewUserID
+                            toCommand.Parameters.AddWithValue("?", NewUserID)
                         Else
-                            strFncValues = strFncValues & Replace(fr_row.Item(tempFromCol).ToString, "'", "''")
+                            toCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
                         End If
-                        strFncValues = strFncValues & ", "
+                        strFncValues = strFncValues & "?, "
                     ElseIf tempFromCol.DataType.Name = "String" Then
-                        strFncValues = strFncValues & "'" & Replace(fr_row.Item(tempFromCol).ToString, "'", "''") & "', "
+                        toCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
+                        strFncValues = strFncValues & "?, "
                     End If
                 Next
                 ' Mid drops the trailing ", " from both lists, so "PageID, Name, " becomes
@@ -1650,14 +1645,13 @@ l_Break:
                 strSql = Mid(strSql, 1, (strSql.Length - 2)) & ")"
                 strSql = strSql & " Values (" & Mid(strFncValues, 1, (strFncValues.Length - 2)) & ")"
                 strFncValues = ""
-                toCommand = New OleDbCommand(strSql, cnTo)
+                toCommand.CommandText = strSql
                 toCommand.ExecuteNonQuery()
             Next
         Catch ex As Exception
         End Try
 
-        ' The live-view cells are copied the same way; Double columns are also written unquoted
-        ' here.
+        ' The live-view cells are copied the same way; Double columns are also passed here.
         strSql = "Select * from LiveViewPages Where FloatingMatrixID = " & FromRw("FloatingMatrixID") & " And UserID = " & FromRw("UserID")
         fromAdapter = New OleDbDataAdapter(New OleDbCommand(strSql, cnFrom))
         fromDT = New DataTable
@@ -1666,29 +1660,31 @@ l_Break:
         Try
             For Each fr_row As DataRow In fromDT.Rows
                 strSql = "Insert Into LiveViewPages ("
+                FrCommand = New OleDbCommand("", cnTo)
                 For Each tempFromCol As DataColumn In fromDT.Columns
                     strSql = strSql & tempFromCol.ColumnName & ", "
                     If tempFromCol.DataType.Name = "Int32" Or _
                        tempFromCol.DataType.Name = "Boolean" Or _
                        tempFromCol.DataType.Name = "Double" Then
                         If tempFromCol.ColumnName = "FloatingMatrixId" Then
-                            strFncValues = strFncValues & FromRw("FloatingMatrixID")
+                            FrCommand.Parameters.AddWithValue("?", FromRw("FloatingMatrixID"))
                         ElseIf tempFromCol.ColumnName = "UserID" Then
-                            strFncValues = strFncValues & NewUserID
+                            FrCommand.Parameters.AddWithValue("?", NewUserID)
                         Else
-                            strFncValues = strFncValues & fr_row.Item(tempFromCol).ToString
+                            FrCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
                         End If
-                        strFncValues = strFncValues & ", "
+                        strFncValues = strFncValues & "?, "
                     ElseIf tempFromCol.DataType.Name = "String" Then
                         Debug.Print(fr_row.Item(tempFromCol).ToString)
-                        strFncValues = strFncValues & "'" & Replace(fr_row.Item(tempFromCol).ToString, "'", "''") & "', "
+                        FrCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
+                        strFncValues = strFncValues & "?, "
                     End If
                 Next
                 strSql = Mid(strSql, 1, (strSql.Length - 2)) & ")"
 
                 strSql = strSql & " Values (" & Mid(strFncValues, 1, (strFncValues.Length - 2)) & ")"
                 strFncValues = ""
-                FrCommand = New OleDbCommand(strSql, cnTo)
+                FrCommand.CommandText = strSql
                 FrCommand.ExecuteNonQuery()
             Next
         Catch ex As Exception
@@ -1715,20 +1711,22 @@ l_Break:
         Try
             For Each fr_row As DataRow In toDT.Rows
                 strSql = "Insert Into LiveViewPages ("
+                FrCommand = New OleDbCommand("", cnTo)
                 For Each tempFromCol As DataColumn In toDT.Columns
                     strSql = strSql & tempFromCol.ColumnName & ", "
                     If tempFromCol.DataType.Name = "Int32" Or _
                        tempFromCol.DataType.Name = "Boolean" Or _
                        tempFromCol.DataType.Name = "Double" Then
                         If tempFromCol.ColumnName = "UserID" Then
-                            strFncValues = strFncValues & NewUserID
+                            FrCommand.Parameters.AddWithValue("?", NewUserID)
                         Else
-                            strFncValues = strFncValues & fr_row.Item(tempFromCol).ToString
+                            FrCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
                         End If
-                        strFncValues = strFncValues & ", "
+                        strFncValues = strFncValues & "?, "
                     ElseIf tempFromCol.DataType.Name = "String" Then
                         Debug.Print(fr_row.Item(tempFromCol).ToString)
-                        strFncValues = strFncValues & "'" & Replace(fr_row.Item(tempFromCol).ToString, "'", "''") & "', "
+                        FrCommand.Parameters.AddWithValue("?", fr_row.Item(tempFromCol))
+                        strFncValues = strFncValues & "?, "
                     Else
                         ' A column type not handled above is only shown in a message. Its name is
                         ' still in the column list.
@@ -1739,7 +1737,7 @@ l_Break:
 
                 strSql = strSql & " Values (" & Mid(strFncValues, 1, (strFncValues.Length - 2)) & ")"
                 strFncValues = ""
-                FrCommand = New OleDbCommand(strSql, cnTo)
+                FrCommand.CommandText = strSql
                 FrCommand.ExecuteNonQuery()
             Next
         Catch ex As Exception
