@@ -12,6 +12,7 @@ Public Class BackupUtilityTests
     Private ReadOnly asm As Assembly = GetType(BackupUtility.frmBackUp).Assembly
     Private ReadOnly frm As New BackupUtility.frmBackUp
     Private ReadOnly seen As New List(Of String)
+    Private ReadOnly installedShown As New List(Of String)
     Private answers As New Queue(Of String)
 
     Public Sub New()
@@ -92,7 +93,7 @@ Public Class BackupUtilityTests
         Exec(cn, "Insert Into DevicePrevilege (UserGroupId, DeviceID, Chnl) Values (?, ?, ?)", 1, 7, 1)
         Exec(cn, "Insert Into FloatingMatrixMaster (FloatingMatrixId, UserId, FloatingMatrixName) Values (?, ?, ?)", 1, 1, "Wall")
         Exec(cn, "Insert Into PageMaster (PageID, FloatingMatrixId, UserID, PageName, TimeInterval) Values (?, ?, ?, ?, ?)", 1, 0, 1, "Entrance", 10)
-        Exec(cn, "Insert Into PageMaster (PageID, FloatingMatrixId, UserID, PageName, TimeInterval) Values (?, ?, ?, ?, ?)", 1, 1, 1, "WallPage", 5)
+        Exec(cn, "Insert Into PageMaster (PageID, FloatingMatrixId, UserID, PageName, TimeInterval) Values (?, ?, ?, ?, ?)", 1, 1, 1, "WallPage", DBNull.Value)
         Exec(cn, "Insert Into LiveViewPages (PageID, FloatingMatrixId, UserID, CellNo, DeviceName, Channel) Values (?, ?, ?, ?, ?, ?)", 1, 0, 1, 1, "LobbyCam", 1)
         Exec(cn, "Insert Into LiveViewPages (PageID, FloatingMatrixId, UserID, CellNo, DeviceName, Channel) Values (?, ?, ?, ?, ?, ?)", 1, 1, 1, 1, "YardDVR", 1)
         Exec(cn, "Insert Into MapSetMaster (MapSetID, UserID, MapSetName) Values (?, ?, ?)", 1, 1, "Site")
@@ -115,6 +116,7 @@ Public Class BackupUtilityTests
             Dim box As TextBox = AllControls(f).OfType(Of TextBox)().FirstOrDefault()
             If f.Name = "frmConfirmation" Then
                 seen.Add("confirm " & CType(AllControls(f).First(Function(c) c.Name = "dgvDBTo"), DataGridView).Rows(0).Cells(0).Value)
+                installedShown.Add(String.Join("|", CType(AllControls(f).First(Function(c) c.Name = "dgvDBFrom"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value)))
                 Dim answer As String = If(answers.Count > 0, answers.Dequeue(), "btnStopImportProcedure")
                 buttons.First(Function(b) b.Name = answer).PerformClick()
             ElseIf box IsNot Nothing Then
@@ -202,7 +204,7 @@ Public Class BackupUtilityTests
         Assert.Equal({"1|2|Live View"}, Rows("Select * From UGPMaster"))
         Assert.Equal({"2|6|1"}, Rows("Select * From DevicePrevilege"))
         Assert.Equal({"1|2|Wall"}, Rows("Select * From FloatingMatrixMaster"))
-        Assert.Equal({"1|0|2|Entrance|10", "1|1|2|WallPage|5"}, Rows("Select * From PageMaster Order By FloatingMatrixId"))
+        Assert.Equal({"1|0|2|Entrance|10", "1|1|2|WallPage|"}, Rows("Select * From PageMaster Order By FloatingMatrixId"))
         Assert.Equal({"1|0|2|1|LobbyCam|1", "1|1|2|1|YardDVR|1"}, Rows("Select * From LiveViewPages Order By FloatingMatrixId"))
         Assert.Equal({"1|2|Site"}, Rows("Select * From MapSetMaster"))
         Assert.Equal({"1|1|6|1|10|20"}, Rows("Select * From MapObjectMaster"))
@@ -210,16 +212,28 @@ Public Class BackupUtilityTests
     End Sub
 
     ' A device with this database's MAC asks once for the table with "All"; a name taken by a
-    ' device of another MAC is asked for again until the answer is free.
+    ' device of another MAC is asked for again until the answer is free. The installed wall and
+    ' page of guard, whose ID differs here, are asked for with their own user and overwritten.
     <Fact>
     Public Sub DuplicatesAreDecidedByTheUser()
         Dim bak As String = OtherSiteBackup(True)
-        Import(bak, "btnOverwriteAllRecords", "ElneTec2Cam", "Camera1 Site2")
+        Dim cn As Object = Connect(para)
+        Exec(cn, "Insert Into UserGroupMaster (UserGroupID, UserGroupName) Values (?, ?)", 2, "Operators")
+        Exec(cn, "Insert Into UserMaster (UserID, UserName, UserGroupID) Values (?, ?, ?)", 2, "guard", 2)
+        Exec(cn, "Insert Into FloatingMatrixMaster (FloatingMatrixId, UserId, FloatingMatrixName) Values (?, ?, ?)", 1, 2, "Old wall")
+        Exec(cn, "Insert Into PageMaster (PageID, FloatingMatrixId, UserID, PageName, TimeInterval) Values (?, ?, ?, ?, ?)", 1, 0, 2, "Old entrance", 20)
+        cn.Close()
+        Import(bak, "btnOverwriteAllRecords", "ElneTec2Cam", "Camera1 Site2", "btnOverwriteAllRecords", "btnOverwriteAllRecords")
 
         Assert.Equal({"confirm DVR1", "input", "input"}, seen.Take(3).ToArray())
         Assert.Equal({"1|DVR1|127.0.0.2", "2|Camera1|127.0.0.2", "3|ElneTec2Cam|127.0.0.1"},
                      Rows("Select DeviceID, DeviceName, IP From DeviceConfig Where DeviceID<4 Order By DeviceID"))
         Assert.Equal({"Camera1 Site2"}, Rows("Select DeviceName From DeviceConfig Where MAC=?", "00:1A:2B:00:00:11"))
+        Assert.Equal({"confirm Wall", "confirm Entrance"}, seen.Skip(3).Take(2).ToArray())
+        Assert.Equal("Old wall|guard", installedShown(1))
+        Assert.Equal({"1|2|Wall"}, Rows("Select * From FloatingMatrixMaster"))
+        Assert.Equal({"1|0|2|Entrance|10"}, Rows("Select * From PageMaster Where FloatingMatrixId=0"))
+        Assert.Equal("message Import data successfully.", seen.Last().Split(ChrW(13))(0))
     End Sub
 
     <Fact>

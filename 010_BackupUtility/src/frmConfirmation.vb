@@ -7,8 +7,9 @@ Imports System.IO
 Public Class frmConfirmation
 
     Public Sub FillDGV(ByVal db As String, ByVal FilteredRow As DataRow, ByVal TableName As String)
-        ' Both the source and the target user-name lookups below run on cnFrom, so it is opened
-        ' before either grid is filled.
+        ' The "Source" grid shows the installed row, whose user is looked up on cnTo, which the
+        ' import holds open. The "Target" grid shows the backup's row, looked up on cnFrom, so it
+        ' is opened before either grid is filled.
         If cnFrom.State <> ConnectionState.Open Then cnFrom.Open()
         Try
             ' This hides the warning for every table except PageMaster. The FloatingMatrixMaster
@@ -56,7 +57,7 @@ Public Class frmConfirmation
                         ' OleDb binds "?" placeholders by position, not by name, so the parameter
                         ' name added below has no effect on matching.
                         sql = "Select UserName From UserMaster Where UserID=?"
-                        Dim cmd As New OleDbCommand(sql, cnFrom)
+                        Dim cmd As New OleDbCommand(sql, cnTo)
                         cmd.Parameters.AddWithValue("@UserID", FilteredRow("UserID"))
                         odr = cmd.ExecuteReader()
                         ' If no user matches, the User cell stays empty.
@@ -79,7 +80,7 @@ Public Class frmConfirmation
                         .Rows(0).Cells(2).Value = If(FilteredRow("FloatingMatrixID") = 0, "LiveView Page", "Floating Matrix")
 
                         sql = "Select UserName From UserMaster Where UserID=?"
-                        Dim cmd As New OleDbCommand(sql, cnFrom)
+                        Dim cmd As New OleDbCommand(sql, cnTo)
                         cmd.Parameters.AddWithValue("@UserID", FilteredRow("UserID"))
                         odr = cmd.ExecuteReader()
                         If odr.Read Then .Rows(0).Cells(3).Value = odr("UserName")
