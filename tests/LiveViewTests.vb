@@ -486,6 +486,10 @@ Public Class NVRWrapperTests
             n.Initilize(12)
             ' "12" holds the digits of 1 and 2 too, but only a whole entry hides a channel.
             Assert.Equal({1, 2, 4, 5, 6, 7, 8, 9, 10, 11}, Channels(n).Select(Function(c) CInt(c.Tag)).ToArray())
+            ' An entry that holds a channel's digits does not hide it from a later entry that is it.
+            n.RestrictedChannels = "12|2"
+            n.Initilize(12)
+            Assert.Equal({1, 3, 4, 5, 6, 7, 8, 9, 10, 11}, Channels(n).Select(Function(c) CInt(c.Tag)).ToArray())
         End Using
     End Sub
 

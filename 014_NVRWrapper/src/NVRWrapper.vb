@@ -575,11 +575,9 @@ Public Class NVRWrapper
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
                     Dim MyArray() As String
-                    ' A channel is skipped when the first "|" entry containing its digits is
-                    ' exactly as long as its number. With "3|12", channels 3 and 12 are skipped.
-                    ' Channels 1 and 2 only match "12" as a substring, differ in length, and stay
-                    ' in the menu.
-                    MyArray = Array.FindAll(NumArray, Function(s) s.Contains(i.ToString))
+                    ' A channel is skipped when a "|" entry is its number. With "3|12", channels 3
+                    ' and 12 are skipped, and channels 1 and 2 stay in the menu.
+                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
                     If MyArray.Length > 0 Then
                         If MyArray(0).Length = i.ToString.Length Then
                             GoTo NextIter
@@ -622,7 +620,7 @@ NextIter:
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
                     Dim MyArray() As String
-                    MyArray = Array.FindAll(NumArray, Function(s) s.Contains(i.ToString))
+                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
                     If MyArray.Length > 0 Then
                         If MyArray(0).Length = i.ToString.Length Then
                             GoTo NextIter
@@ -634,7 +632,7 @@ NextIter:
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
                     Dim MyArray() As String
-                    MyArray = Array.FindAll(NumArray, Function(s) s.Contains(i.ToString))
+                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
                     If MyArray.Length > 0 Then
                         If MyArray(0).Length = i.ToString.Length Then
                             GoTo NextIter
@@ -783,9 +781,9 @@ NextIter:
 #Region "NVR Operations"
     Private Sub cmdAudio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAudio.Click
         Try
-            ' CInt(True) is -1 and CInt(False) is 0, so the control gets -1 when audio was on and
-            ' 0 when it was off. The status flips only after the call succeeds.
-            AxLVActiveX1.EnableAudio(_ShowChannel, CInt(AudioSwitchStatus))
+            ' CInt(True) is -1 and CInt(False) is 0, so the control gets -1 when audio was off and
+            ' 0 when it was on. The status flips only after the call succeeds.
+            AxLVActiveX1.EnableAudio(_ShowChannel, CInt(Not AudioSwitchStatus))
             AudioSwitchStatus = Not (AudioSwitchStatus)
         Catch ex As Exception
 
