@@ -485,10 +485,6 @@ Public Class lwWrapper
             _RecordingInProgress = value
         End Set
     End Property
-    ''' <summary>
-    ''' The backing field is Boolean, so the getter yields "True" or "False". A set value that is
-    ''' not a Boolean string throws InvalidCastException.
-    ''' </summary>
     Public Property RecordingCID() As String
         Get
             Return _RecCID
@@ -587,7 +583,7 @@ Public Class lwWrapper
 #End Region
 
 #Region "Recording Related Run time Parameters"
-    Private _RecCID As Boolean
+    Private _RecCID As String
     Private _AllowRecording As Boolean = False
     Private _RecordingType As String
     Private _RecHandle As Integer
