@@ -1,8 +1,8 @@
 Imports System.Timers
 
 ''' <summary>
-''' Raises CreateNewFile every TimeInterval minutes and CheckRecordingStatus once, two minutes after
-''' start. Both events are raised on thread-pool threads.
+''' Raises CreateNewFile every TimeInterval minutes and, when CheckRecordStatus is set,
+''' CheckRecordingStatus once, two minutes after start. Both events are raised on thread-pool threads.
 ''' </summary>
 Public Class RecordingTimer : Implements IDisposable
 
@@ -27,6 +27,7 @@ Public Class RecordingTimer : Implements IDisposable
         tm.Start()
         AddHandler tm.Elapsed, AddressOf OnTimed
 
+        If Not CheckRecordStatus Then Exit Sub
         tmRecordStatus = New System.Timers.Timer
         ' 120000 ms is 2 minutes.
         tmRecordStatus.Interval = 120000
