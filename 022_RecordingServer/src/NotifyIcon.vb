@@ -1217,7 +1217,7 @@ Public Class NotifyIcon
                                 reconnectTimer = New TimerClass()
                                 AddHandler reconnectTimer.ReconnectNowLWIP, AddressOf ReconnectLWIP
                                 reconnectTimer.ReconnectInitLWIP(DeviceName, ip, port, username, password, DeviceModel, Streammanual, CStr(i), EndTimemanual, False, RecordingTypemanual, sessionIDmanual)
-                                If Not Common.DisconnectRecCollectionDevice.Contains(DeviceName + "|" + Channel) Then
+                                If Not Common.DisconnectRecCollectionDevice.Contains(DeviceName + "|" + CStr(i)) Then
                                     ' The Contains check guards Collection.Add, which throws on a
                                     ' duplicate key.
                                     Common.DisconnectRecCollectionDevice.Add(reconnectTimer, DeviceName + "|" + CStr(i))
