@@ -82,6 +82,9 @@ Public Class diskSpaceChecker
                 RaiseEvent LowDiskSpace(Me._RecordPath)
             End If
         Catch ex As Exception
+            ' Written to the watchdog's error log, as frmWatchDog writes its own errors.
+            IO.Directory.CreateDirectory(Application.StartupPath & "\ErrorLog")
+            IO.File.AppendAllText(Application.StartupPath & "\ErrorLog\WatchdogLog_" & Format(Today.Date, "yyyyMMdd") & ".log", Now & " : " & ex.Message & "==checkForFreeDiskSpace" & vbCrLf)
         Finally
             If mydadp IsNot Nothing Then
                 mydadp.Dispose()
