@@ -574,15 +574,9 @@ Public Class NVRWrapper
                 Dim NumArray() As String
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
-                    Dim MyArray() As String
                     ' A channel is skipped when a "|" entry is its number. With "3|12", channels 3
                     ' and 12 are skipped, and channels 1 and 2 stay in the menu.
-                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
-                    If MyArray.Length > 0 Then
-                        If MyArray(0).Length = i.ToString.Length Then
-                            GoTo NextIter
-                        End If
-                    End If
+                    If Array.IndexOf(NumArray, i.ToString) >= 0 Then GoTo NextIter
                 End If
                 ' Every item gets the same Name, so items are told apart by Tag and Text, never by
                 ' Name.
@@ -619,25 +613,13 @@ NextIter:
             If SplitClick(1) <> i Then
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
-                    Dim MyArray() As String
-                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
-                    If MyArray.Length > 0 Then
-                        If MyArray(0).Length = i.ToString.Length Then
-                            GoTo NextIter
-                        End If
-                    End If
+                    If Array.IndexOf(NumArray, i.ToString) >= 0 Then GoTo NextIter
                 End If
                 chann(i).Checked = False
             Else
                 If Not _RestrictedChannels Is Nothing Then
                     NumArray = _RestrictedChannels.Split("|")
-                    Dim MyArray() As String
-                    MyArray = Array.FindAll(NumArray, Function(s) s = i.ToString)
-                    If MyArray.Length > 0 Then
-                        If MyArray(0).Length = i.ToString.Length Then
-                            GoTo NextIter
-                        End If
-                    End If
+                    If Array.IndexOf(NumArray, i.ToString) >= 0 Then GoTo NextIter
                 End If
                 ' Keeps the previous zero-based channel. Going from item 2 to item 5 raises
                 ' ChannelChanged(Me, 1, 4).
